@@ -27,6 +27,9 @@ Partial Public Class RuangGroup
         init()
     End Sub
 
+    Private Sub init()
+    End Sub
+
 #Region "CRUD"
     ''' <summary>
     ''' Adds a room group from its code, name and inserting user. TglInsert is not sent. Returns
