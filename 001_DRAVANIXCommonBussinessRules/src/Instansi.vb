@@ -154,12 +154,146 @@ Public Class Instansi
 #Region "Insert and Update Methods"
 
     Public Overrides Function Insert() As Boolean
+        Return Execute("sp_instansi_insert", True)
     End Function
 
     Public Overrides Function Update() As Boolean
+        Return Execute("sp_instansi_update", True)
     End Function
 
     Public Overrides Function Delete() As Boolean
+        Return Execute("sp_instansi_delete", False)
+    End Function
+
+    ''' <summary>
+    ''' Runs one write procedure: Kdinstansi always, every other property when allFields is set.
+    ''' </summary>
+    Private Function Execute(ByVal procName As String, ByVal allFields As Boolean) As Boolean
+        Dim cmd As New SqlCommand
+        cmd.CommandText = procName
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Connection = _mainConnection
+        Try
+            cmd.Parameters.AddWithValue("@kdinstansi", _kdinstansi)
+            If allFields Then
+                cmd.Parameters.AddWithValue("@nminstansi", _nminstansi)
+                cmd.Parameters.AddWithValue("@kdtipe", _kdtipe)
+                cmd.Parameters.AddWithValue("@kdofficer", _kdofficer)
+                cmd.Parameters.AddWithValue("@contactperson", _contactperson)
+                cmd.Parameters.AddWithValue("@nohpcperson", _nohpcperson)
+                cmd.Parameters.AddWithValue("@almtinstansi", _almtinstansi)
+                cmd.Parameters.AddWithValue("@notelp", _notelp)
+                cmd.Parameters.AddWithValue("@nofax", _nofax)
+                cmd.Parameters.AddWithValue("@jatahkls", _jatahkls)
+                cmd.Parameters.AddWithValue("@tglmulai", _tglmulai)
+                cmd.Parameters.AddWithValue("@tglakhir", _tglakhir)
+                cmd.Parameters.AddWithValue("@keterangan", _keterangan)
+                cmd.Parameters.AddWithValue("@kdaccount", _kdaccount)
+                cmd.Parameters.AddWithValue("@ringkasan", _ringkasan)
+                cmd.Parameters.AddWithValue("@nokontrak", _nokontrak)
+                cmd.Parameters.AddWithValue("@isbiayaservice", _IsBiayaService)
+                cmd.Parameters.AddWithValue("@isbiayaserviceglobal", _IsBiayaServiceGlobal)
+                cmd.Parameters.AddWithValue("@isbiayaservicepersen", _IsBiayaServicePersen)
+                cmd.Parameters.AddWithValue("@persenservice", _persenService)
+                cmd.Parameters.AddWithValue("@amountservice", _amountService)
+                cmd.Parameters.AddWithValue("@isbiayaadm", _isBiayaAdm)
+                cmd.Parameters.AddWithValue("@isadmglobal", _isAdmGlobal)
+                cmd.Parameters.AddWithValue("@isadmpersen", _isAdmPersen)
+                cmd.Parameters.AddWithValue("@persenadm", _persenadm)
+                cmd.Parameters.AddWithValue("@amountadm", _amountadm)
+                cmd.Parameters.AddWithValue("@aktif", _aktif)
+                cmd.Parameters.AddWithValue("@markuprj", _markuprj)
+                cmd.Parameters.AddWithValue("@markupri", _markupri)
+                cmd.Parameters.AddWithValue("@markuprd", _markuprd)
+                cmd.Parameters.AddWithValue("@markupbbs", _markupbbs)
+                cmd.Parameters.AddWithValue("@kdpos", _kdpos)
+                cmd.Parameters.AddWithValue("@kelurahan", _kelurahan)
+                cmd.Parameters.AddWithValue("@kecamatan", _kecamatan)
+                cmd.Parameters.AddWithValue("@dati2", _dati2)
+                cmd.Parameters.AddWithValue("@afterdisc", _afterDisc)
+                cmd.Parameters.AddWithValue("@jaminobat", _jaminobat)
+                cmd.Parameters.AddWithValue("@jaminselisih", _jaminselisih)
+                cmd.Parameters.AddWithValue("@amountdisc", _amountdisc)
+                cmd.Parameters.AddWithValue("@persendisc", _persendisc)
+                cmd.Parameters.AddWithValue("@contactperson2", _contactperson2)
+                cmd.Parameters.AddWithValue("@almtinstansi2", _almtinstansi2)
+                cmd.Parameters.AddWithValue("@discall", _discall)
+                cmd.Parameters.AddWithValue("@jmdiscobat", _jmdiscobat)
+                cmd.Parameters.AddWithValue("@tipetr", _tipetr)
+                cmd.Parameters.AddWithValue("@kontrakri", _kontrakRI)
+                cmd.Parameters.AddWithValue("@kontrakrd", _kontrakRD)
+                cmd.Parameters.AddWithValue("@kontrakgigi", _kontrakGigi)
+                cmd.Parameters.AddWithValue("@blacklist", _blacklist)
+                cmd.Parameters.AddWithValue("@jaminobatrj", _jaminobatrj)
+                cmd.Parameters.AddWithValue("@jmdiscobatrj", _jmdiscobatrj)
+                cmd.Parameters.AddWithValue("@jaminobatrd", _jaminobatRd)
+                cmd.Parameters.AddWithValue("@jmdiscobatrd", _jmdiscobatrd)
+                cmd.Parameters.AddWithValue("@kontrakrj", _kontrakRJ)
+                cmd.Parameters.AddWithValue("@kontrakmcu", _kontrakMCU)
+                cmd.Parameters.AddWithValue("@kontrakbersalin", _kontrakBersalin)
+                cmd.Parameters.AddWithValue("@kdjntarif", _kdjntarif)
+                cmd.Parameters.AddWithValue("@tglupdate", _tglupdate)
+                cmd.Parameters.AddWithValue("@usrupdate", _usrupdate)
+                cmd.Parameters.AddWithValue("@tagihanminrj", _tagihanminrj)
+                cmd.Parameters.AddWithValue("@tagihanminri", _tagihanminri)
+                cmd.Parameters.AddWithValue("@tagihanminrd", _tagihanminrd)
+                cmd.Parameters.AddWithValue("@jaminri", _jaminRI)
+                cmd.Parameters.AddWithValue("@jaminrj", _jaminRJ)
+                cmd.Parameters.AddWithValue("@jaminrd", _jaminRd)
+                cmd.Parameters.AddWithValue("@jaminmcu", _JaminMCU)
+                cmd.Parameters.AddWithValue("@kdmarkupri", _kdmarkupRI)
+                cmd.Parameters.AddWithValue("@kdmarkuprj", _kdmarkupRJ)
+                cmd.Parameters.AddWithValue("@kdmarkuprd", _kdmarkupRD)
+                cmd.Parameters.AddWithValue("@jasatotal", _jasatotal)
+                cmd.Parameters.AddWithValue("@jaminlg", _jaminlg)
+                cmd.Parameters.AddWithValue("@markuplg", _markuplg)
+                cmd.Parameters.AddWithValue("@kdmarkuplg", _kdmarkuplg)
+                cmd.Parameters.AddWithValue("@kdinstansihd", _kdinstansiHD)
+                cmd.Parameters.AddWithValue("@kontrakmd", _kontrakMD)
+                cmd.Parameters.AddWithValue("@jmdiskonri", _jmdiskonri)
+                cmd.Parameters.AddWithValue("@jmdiskonrj", _jmdiskonrj)
+                cmd.Parameters.AddWithValue("@jmdiskonrd", _jmdiskonrd)
+                cmd.Parameters.AddWithValue("@jmdiskonmd", _jmdiskonmd)
+                cmd.Parameters.AddWithValue("@jmdiskonmcu", _JmDiskonMCU)
+                cmd.Parameters.AddWithValue("@jaminmd", _jaminMd)
+                cmd.Parameters.AddWithValue("@jaminobatmd", _jaminobatMd)
+                cmd.Parameters.AddWithValue("@kdmarkupmd", _kdmarkupMD)
+                cmd.Parameters.AddWithValue("@markupmd", _markupmd)
+                cmd.Parameters.AddWithValue("@jmdiscobatmd", _jmdiscobatmd)
+                cmd.Parameters.AddWithValue("@kdcito", _kdcito)
+                cmd.Parameters.AddWithValue("@kdpenyulit", _kdpenyulit)
+                cmd.Parameters.AddWithValue("@istariffix", _isTarifFix)
+            End If
+            _mainConnection.Open()
+            cmd.ExecuteNonQuery()
+            If allFields Then
+                ' The mark-up by institution settings are written by their own procedure.
+                cmd.CommandText = "sp_instansi_update_markupinst"
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@kdinstansi", _kdinstansi)
+                cmd.Parameters.AddWithValue("@ismarkupinstri", _IsMarkUpInstRI)
+                cmd.Parameters.AddWithValue("@ismarkupinstrj", _IsMarkUpInstRJ)
+                cmd.Parameters.AddWithValue("@ismarkupinstrd", _IsMarkUpInstRD)
+                cmd.Parameters.AddWithValue("@ismarkupinstmd", _IsMarkUpInstMD)
+                cmd.Parameters.AddWithValue("@ismarkupinstmcu", _IsMarkUpInstMCU)
+                cmd.Parameters.AddWithValue("@ismarkupinstfm", _IsMarkUpInstFM)
+                cmd.Parameters.AddWithValue("@ismarkupinstlg", _IsMarkUpInstLG)
+                cmd.Parameters.AddWithValue("@markupinstri", _MarkUpInstRI)
+                cmd.Parameters.AddWithValue("@markupinstrj", _MarkUpInstRJ)
+                cmd.Parameters.AddWithValue("@markupinstrd", _MarkUpInstRD)
+                cmd.Parameters.AddWithValue("@markupinstmd", _MarkUpInstMD)
+                cmd.Parameters.AddWithValue("@markupinstmcu", _MarkUpInstMCU)
+                cmd.Parameters.AddWithValue("@markupinstfm", _MarkUpInstFM)
+                cmd.Parameters.AddWithValue("@markupinstlg", _MarkUpInstLG)
+                cmd.ExecuteNonQuery()
+            End If
+            Return True
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            cmd.Dispose()
+        End Try
     End Function
 
 #End Region
@@ -167,6 +301,23 @@ Public Class Instansi
 #Region "Select Methods"
 
     Public Overrides Function SelectAll() As DataTable
+        Dim cmd As New SqlCommand
+        cmd.CommandText = "sp_instansi_selectall"
+        cmd.CommandType = CommandType.StoredProcedure
+        Dim retVal As New DataTable("instansi")
+        Dim da As New SqlDataAdapter(cmd)
+        cmd.Connection = _mainConnection
+        Try
+            _mainConnection.Open()
+            da.Fill(retVal)
+            Return retVal
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            cmd.Dispose()
+            da.Dispose()
+        End Try
     End Function
 
     ''' <summary>

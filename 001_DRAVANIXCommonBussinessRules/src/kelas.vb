@@ -40,13 +40,40 @@ Public Class Kelas
 
 #Region "Inherited Methods"
     Public Overrides Function Insert() As Boolean
+        Return Execute("spfm_Kelas_Insert", True)
     End Function
 
     Public Overrides Function Update() As Boolean
-
+        Return Execute("spfm_Kelas_Update", True)
     End Function
 
     Public Overrides Function Delete() As Boolean
+        Return Execute("spfm_Kelas_Delete", False)
+    End Function
+
+    Private Function Execute(ByVal procName As String, ByVal allFields As Boolean) As Boolean
+        Dim cmd As New SqlCommand
+        cmd.CommandText = procName
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Connection = _mainConnection
+        Try
+            cmd.Parameters.Add(New SqlParameter("@kdkelas", _kdkelas))
+            If allFields Then
+                cmd.Parameters.Add(New SqlParameter("@nmkelas", _nmkelas))
+                cmd.Parameters.Add(New SqlParameter("@aktif", _aktif))
+                cmd.Parameters.Add(New SqlParameter("@markup", _markup))
+                cmd.Parameters.Add(New SqlParameter("@markuplg", _markuplg))
+                cmd.Parameters.Add(New SqlParameter("@kdkelasrm", _kdkelasrm))
+            End If
+            _mainConnection.Open()
+            cmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            Call ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            cmd.Dispose()
+        End Try
     End Function
 
     Public Overrides Function SelectAll() As DataTable
