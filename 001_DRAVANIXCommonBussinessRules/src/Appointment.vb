@@ -364,8 +364,7 @@ Public Class Appointment
 
    ''' <summary>
    ''' Uses the same procedure as SelectAppNumber but returns the number RCount already holds, not
-   ''' the next one. It also takes the date prefix from characters 2 to 7 of the date's default
-   ''' string form instead of Format with yyMMdd.
+   ''' the next one, with the same yyMMdd date prefix.
    ''' </summary>
    Public Function SelectMaxAppNumber() As String
        Dim objcmd As New SqlCommand
@@ -388,9 +387,9 @@ Public Class Appointment
                    ' returns Nothing.
                    strP = ProcessNull.GetString(objTable.Rows(0).Item("RCount")).Substring(6, 4)
                    ' The sequence is only re-padded to four digits, not incremented.
-                   strAppNo = _TglApp.Value.ToString.Substring(2, 6) + Format(CInt(strP), "0###")
+                   strAppNo = Format(_TglApp.Value, "yyMMdd") + Format(CInt(strP), "0###")
                Else
-                   strAppNo = _TglApp.Value.ToString.Substring(2, 6) + "0001"
+                   strAppNo = Format(_TglApp.Value, "yyMMdd") + "0001"
                End If
 
                Return strAppNo
@@ -576,13 +575,15 @@ Public Class Appointment
    End Property
 
    ''' <summary>
-   ''' Read-only. No member shown here assigns _TglApp, yet SelectAppNumber, SelectMaxAppNumber and
-   ''' every date lookup read it.
+   ''' The booking date that Update, SelectAppNumber, SelectMaxAppNumber and every date lookup send.
    ''' </summary>
-   Public ReadOnly Property TglApp() As SqlDateTime
+   Public Property TglApp() As SqlDateTime
        Get
            Return Me._TglApp
        End Get
+       Set(ByVal Value As SqlDateTime)
+           Me._TglApp = Value
+       End Set
    End Property
 
    Public Property JamApp() As SqlString

@@ -136,6 +136,24 @@ Public Class AppointmentMCU
 
     Public Overrides Function Delete() As Boolean
         Dim IsSuccess As Boolean
+        Dim cmd As New SqlCommand
+
+        cmd.CommandText = "dbo.[spmcu_Appointment_Delete]"
+        cmd.CommandType = CommandType.StoredProcedure
+        cmd.Connection = _mainConnection
+
+        Try
+            cmd.Parameters.Add("@NoApp", _NoApp)
+
+            _mainConnection.Open()
+            cmd.ExecuteNonQuery()
+            IsSuccess = True
+        Catch exp As Exception
+            Call ExceptionManager.Publish(exp)
+        Finally
+            _mainConnection.Close()
+            cmd.Dispose()
+        End Try
         Return IsSuccess
     End Function
 
@@ -438,7 +456,7 @@ Public Class AppointmentMCU
         Dim IsSuccess As Boolean
         Dim cmd As New SqlCommand
 
-        cmd.CommandText = "dbo.[spmcu_AppointmentDt_Update]"
+        cmd.CommandText = "dbo.[spmcu_AppointmentDt_Delete]"
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Connection = _mainConnection
 

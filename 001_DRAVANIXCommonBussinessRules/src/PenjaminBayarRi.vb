@@ -1,5 +1,6 @@
 Imports DRAVANIX.Medinfras.Common
 Imports System.Data.SqlTypes
+Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Holds an insurer's coverage of an inpatient stay as SqlTypes values, so each field can carry
@@ -15,16 +16,73 @@ Public Class PenjaminBayarRi
     End Sub
 
     Public Overrides Function Insert() As Boolean
-
+        Return RunProcedure("spri_penjaminbayar_insert", True)
     End Function
     Public Overrides Function Update() As Boolean
-
+        Return RunProcedure("spri_penjaminbayar_update", True)
     End Function
     Public Overrides Function Delete() As Boolean
-
+        Return RunProcedure("spri_penjaminbayar_delete", False)
     End Function
     Public Overrides Function SelectAll() As System.Data.DataTable
-
+        Dim oSqlCmd As New SqlCommand("spri_penjaminbayar_selectall", _mainConnection)
+        Dim oSqlAdapt As New SqlDataAdapter(oSqlCmd)
+        Dim oTable As New DataTable("ri_penjaminbayar")
+        oSqlCmd.CommandType = CommandType.StoredProcedure
+        Try
+            _mainConnection.Open()
+            oSqlAdapt.Fill(oTable)
+            Return oTable
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            oSqlCmd.Dispose()
+            oSqlAdapt.Dispose()
+        End Try
+    End Function
+    ''' <summary>
+    ''' Runs a write procedure keyed by Noreg and Counter; with allFields every field is sent too.
+    ''' </summary>
+    Private Function RunProcedure(ByVal strProcedure As String, ByVal allFields As Boolean) As Boolean
+        Dim oSqlCmd As New SqlCommand(strProcedure, _mainConnection)
+        oSqlCmd.CommandType = CommandType.StoredProcedure
+        Try
+            With oSqlCmd.Parameters
+                .AddWithValue("@noreg", _noreg)
+                .AddWithValue("@counter", _counter)
+                If allFields Then
+                    .AddWithValue("@kdinstansi", _kdinstansi)
+                    .AddWithValue("@kdplafon", _kdplafon)
+                    .AddWithValue("@kdhubinst", _kdhubinst)
+                    .AddWithValue("@kdkelas", _kdkelas)
+                    .AddWithValue("@nip", _nip)
+                    .AddWithValue("@usrupdate", _usrupdate)
+                    .AddWithValue("@usrinsert", _usrinsert)
+                    .AddWithValue("@tglakhir", _tglakhir)
+                    .AddWithValue("@tglupdate", _tglupdate)
+                    .AddWithValue("@tglinsert", _tglinsert)
+                    .AddWithValue("@tglmulai", _tglmulai)
+                    .AddWithValue("@plafon", _plafon)
+                    .AddWithValue("@sisaplafon", _sisaplafon)
+                    .AddWithValue("@fplafonperhari", _fplafonperhari)
+                    .AddWithValue("@keterangan", _keterangan)
+                    .AddWithValue("@nmpeserta", _nmpeserta)
+                    .AddWithValue("@norm", _norm)
+                    .AddWithValue("@nomorkartu", _nomorkartu)
+                    .AddWithValue("@ketinstansi", _ketinstansi)
+                    .AddWithValue("@kdjmbayar", _kdjmbayar)
+                End If
+            End With
+            _mainConnection.Open()
+            oSqlCmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            oSqlCmd.Dispose()
+        End Try
     End Function
     Private _noreg As SqlTypes.SqlString
     Public Property Noreg() As SqlTypes.SqlString

@@ -1,10 +1,11 @@
 Imports DRAVANIX.Medinfras.Common
 Imports System.Data.SqlTypes
+Imports System.Data.SqlClient
 
 ''' <summary>
 ''' Holds one inpatient registration row in SqlTypes values. Most setters throw on Null, so once
-''' such a field holds a value it cannot be set back to Null through this class. The read-only dates
-''' have no setter, and their fields are private, so only code inside this class can change them.
+''' such a field holds a value it cannot be set back to Null through this class. The dates have setters
+''' without a Null check.
 ''' </summary>
 Public Class RegistrasiRi
     Inherits BRInteractionBase
@@ -115,24 +116,141 @@ Public Class RegistrasiRi
 
 
     Public Overrides Function Insert() As Boolean
-
+        Return RunProcedure("spri_registrasi_insert", True)
     End Function
     Public Overrides Function Update() As Boolean
+        Return RunProcedure("spri_registrasi_update", True)
     End Function
 
     Public Overrides Function Delete() As Boolean
+        Return RunProcedure("spri_registrasi_delete", False)
     End Function
 
     Public Overrides Function SelectAll() As System.Data.DataTable
+        Dim oSqlCmd As New SqlCommand("spri_registrasi_selectall", _mainConnection)
+        Dim oSqlAdapt As New SqlDataAdapter(oSqlCmd)
+        Dim oTable As New DataTable("ri_reg")
+        oSqlCmd.CommandType = CommandType.StoredProcedure
+        Try
+            _mainConnection.Open()
+            oSqlAdapt.Fill(oTable)
+            Return oTable
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            oSqlCmd.Dispose()
+            oSqlAdapt.Dispose()
+        End Try
     End Function
 
     ''' <summary>
-    ''' There is no setter, so callers cannot change this date through this class.
+    ''' Runs a write procedure keyed by Noreg; with allFields every field of the row is sent too.
     ''' </summary>
-    Public ReadOnly Property TglRawatRi() As SqlTypes.SqlDateTime
+    Private Function RunProcedure(ByVal strProcedure As String, ByVal allFields As Boolean) As Boolean
+        Dim oSqlCmd As New SqlCommand(strProcedure, _mainConnection)
+        oSqlCmd.CommandType = CommandType.StoredProcedure
+        Try
+            With oSqlCmd.Parameters
+                .AddWithValue("@noreg", _noreg)
+                If allFields Then
+                    .AddWithValue("@tglrawatri", _tglrawatri)
+                    .AddWithValue("@rawatrike", _rawatrike)
+                    .AddWithValue("@tglmasuk", _tglmasuk)
+                    .AddWithValue("@kdinstansi", _kdinstansi)
+                    .AddWithValue("@nminstansi", _nminstansi)
+                    .AddWithValue("@kdplafon", _kdplafon)
+                    .AddWithValue("@noregrj", _noregrj)
+                    .AddWithValue("@noregrd", _noregrd)
+                    .AddWithValue("@norm", _norm)
+                    .AddWithValue("@oldnorm", _oldNoRM)
+                    .AddWithValue("@nores", _nores)
+                    .AddWithValue("@kdmasukrs", _kdmasukrs)
+                    .AddWithValue("@kdpengirim", _kdpengirim)
+                    .AddWithValue("@nopengirim", _nopengirim)
+                    .AddWithValue("@jammasuk", _jammasuk)
+                    .AddWithValue("@rawatke", _rawatke)
+                    .AddWithValue("@kdcharge", _kdcharge)
+                    .AddWithValue("@kdruang", _kdruang)
+                    .AddWithValue("@kdkelas", _kdkelas)
+                    .AddWithValue("@nott", _nott)
+                    .AddWithValue("@kdsmf", _kdsmf)
+                    .AddWithValue("@kdruangasal", _kdruangasal)
+                    .AddWithValue("@kdkelasasal", _kdkelasasal)
+                    .AddWithValue("@nottasal", _nottasal)
+                    .AddWithValue("@kdsmfasal", _kdsmfasal)
+                    .AddWithValue("@kdjmbayar", _kdjmbayar)
+                    .AddWithValue("@partus", _partus)
+                    .AddWithValue("@keluar", _keluar)
+                    .AddWithValue("@tglmutasi", _tglmutasi)
+                    .AddWithValue("@tglkeluar", _tglkeluar)
+                    .AddWithValue("@jamkeluar", _jamkeluar)
+                    .AddWithValue("@kdkeadaankeluar", _kdkeadaankeluar)
+                    .AddWithValue("@kdcarakeluar", _kdcarakeluar)
+                    .AddWithValue("@kdstatuspsn", _kdstatuspsn)
+                    .AddWithValue("@tutup", _tutup)
+                    .AddWithValue("@tgltutup", _tgltutup)
+                    .AddWithValue("@member", _member)
+                    .AddWithValue("@nomember", _nomember)
+                    .AddWithValue("@bayi", _bayi)
+                    .AddWithValue("@kdkelaspermintaan", _kdkelaspermintaan)
+                    .AddWithValue("@batal", _batal)
+                    .AddWithValue("@tglbatal", _tglbatal)
+                    .AddWithValue("@usrbatal", _usrbatal)
+                    .AddWithValue("@petugas", _petugas)
+                    .AddWithValue("@petugaskeluar", _petugaskeluar)
+                    .AddWithValue("@pilihby", _pilihby)
+                    .AddWithValue("@meterai", _meterai)
+                    .AddWithValue("@tglcetak", _tglcetak)
+                    .AddWithValue("@kddokter", _kddokter)
+                    .AddWithValue("@jmlumuka", _jmlumuka)
+                    .AddWithValue("@notagih", _notagih)
+                    .AddWithValue("@biayakartu", _biayakartu)
+                    .AddWithValue("@pasienkhusus", _pasienkhusus)
+                    .AddWithValue("@nobayaradm", _nobayaradm)
+                    .AddWithValue("@nobayarkartu", _nobayarkartu)
+                    .AddWithValue("@nobayarservice", _nobayarservice)
+                    .AddWithValue("@tglupdate", _tglupdate)
+                    .AddWithValue("@tglinsert", _tglinsert)
+                    .AddWithValue("@usrupdate", _usrupdate)
+                    .AddWithValue("@usrinsert", _usrinsert)
+                    .AddWithValue("@keterangan", _keterangan)
+                    .AddWithValue("@jmharirawat", _jmharirawat)
+                    .AddWithValue("@validasi", _validasi)
+                    .AddWithValue("@mutasi", _mutasi)
+                    .AddWithValue("@rencanapulang", _rencanapulang)
+                    .AddWithValue("@tglrencanapulang", _tglrencanapulang)
+                    .AddWithValue("@statusklinis", _statusklinis)
+                    .AddWithValue("@tpasien", _tpasien)
+                    .AddWithValue("@tinstansi", _tinstansi)
+                    .AddWithValue("@admpasien", _admpasien)
+                    .AddWithValue("@adminstansi", _adminstansi)
+                    .AddWithValue("@servicepasien", _ServicePasien)
+                    .AddWithValue("@serviceinstansi", _ServiceInstansi)
+                    .AddWithValue("@resumeketerangan", _resumeKeterangan)
+                    .AddWithValue("@resumetindakanterapi", _resumeTindakanTerapi)
+                    .AddWithValue("@resumesaran", _resumeSaran)
+                    .AddWithValue("@resumeobat", _resumeObat)
+                End If
+            End With
+            _mainConnection.Open()
+            oSqlCmd.ExecuteNonQuery()
+            Return True
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            oSqlCmd.Dispose()
+        End Try
+    End Function
+
+    Public Property TglRawatRi() As SqlTypes.SqlDateTime
         Get
             Return _tglrawatri
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglrawatri = Value
+        End Set
     End Property
 
     ''' <summary>
@@ -149,10 +267,13 @@ Public Class RegistrasiRi
         End Set
     End Property
 
-    Public ReadOnly Property TglMasuk() As SqlTypes.SqlDateTime
+    Public Property TglMasuk() As SqlTypes.SqlDateTime
         Get
             Return _tglmasuk
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglmasuk = Value
+        End Set
     End Property
 
     Public Property KdInstansi() As SqlTypes.SqlString
@@ -513,20 +634,22 @@ Public Class RegistrasiRi
         End Set
     End Property
 
-    Public ReadOnly Property Tglmutasi() As SqlTypes.SqlDateTime
+    Public Property Tglmutasi() As SqlTypes.SqlDateTime
         Get
             Return _tglmutasi
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglmutasi = Value
+        End Set
     End Property
 
-    ''' <summary>
-    ''' Read-only, like TglMasuk and the other read-only dates: the value is exposed but cannot be
-    ''' assigned from outside.
-    ''' </summary>
-    Public ReadOnly Property Tglkeluar() As SqlTypes.SqlDateTime
+    Public Property Tglkeluar() As SqlTypes.SqlDateTime
         Get
             Return _tglkeluar
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglkeluar = Value
+        End Set
     End Property
 
     ''' <summary>
@@ -591,7 +714,7 @@ Public Class RegistrasiRi
     End Property
 
     ''' <summary>
-    ''' Setting Tutup does not change Tgltutup, which has no setter in this class.
+    ''' Setting Tutup does not change Tgltutup, which is set on its own.
     ''' </summary>
     Public Property Tutup() As SqlTypes.SqlBoolean
         Get
@@ -606,10 +729,13 @@ Public Class RegistrasiRi
         End Set
     End Property
 
-    Public ReadOnly Property Tgltutup() As SqlTypes.SqlDateTime
+    Public Property Tgltutup() As SqlTypes.SqlDateTime
         Get
             Return _tgltutup
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tgltutup = Value
+        End Set
     End Property
 
     ''' <summary>
@@ -685,10 +811,13 @@ Public Class RegistrasiRi
         End Set
     End Property
 
-    Public ReadOnly Property Tglbatal() As SqlTypes.SqlDateTime
+    Public Property Tglbatal() As SqlTypes.SqlDateTime
         Get
             Return _tglbatal
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglbatal = Value
+        End Set
     End Property
 
     Public Property Usrbatal() As SqlTypes.SqlString
@@ -756,10 +885,13 @@ Public Class RegistrasiRi
         End Set
     End Property
 
-    Public ReadOnly Property Tglcetak() As SqlTypes.SqlDateTime
+    Public Property Tglcetak() As SqlTypes.SqlDateTime
         Get
             Return _tglcetak
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglcetak = Value
+        End Set
     End Property
 
     Public Property Kddokter() As SqlTypes.SqlString
