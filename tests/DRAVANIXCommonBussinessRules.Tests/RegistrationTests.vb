@@ -20,7 +20,7 @@ Public Class RegistrationTests
             Query("INSERT INTO " & t & " (noreg, norm) VALUES (@p0, @p1)", noreg, norm)
         Next
         Assert.True(New RegistrasiRi() With {.Noreg = noreg, .Norm = norm}.Insert())
-        Query("INSERT INTO rj_poliklinik (kdpoli, nmpoli) VALUES (@p0, 'Anak')", poli)
+        Assert.True(New Poliklinik_RS() With {.Kdpoli = poli, .Nmpoli = "Anak"}.Insert())
         Query("INSERT INTO stdfielddt (kdfield, kduser, nmkduser) VALUES (@p0, '01', 'Tablet')", kd)
         Dim r As New Registrasi()
         Assert.Equal(norm, First(r.Get_DynamicRJREG_MedicalRecord(noreg, "norm", 1)))
@@ -35,9 +35,11 @@ Public Class RegistrationTests
     Public Sub ReadsAVisitsTransactionHeadersPaymentsAndInitialDiagnosis()
         Dim noreg = NewKey("RJ"), poli = NewKey("P"), dx = NewKey("D")
         Query("INSERT INTO rj_transhd (noreg, nobukti, kdpoli, kddokter) VALUES (@p0, 'B1', @p1, 'DR1'), (@p0, 'B2', 'X', 'DR2')", noreg, poli)
-        Query("INSERT INTO pembayaran (nobayar, noreg, appid, jumlah) VALUES (@p0, @p0, 'RJ', 50000)", noreg)
-        Query("INSERT INTO diagnosa (kddiagnosa, nmdiagnosa) VALUES (@p0, 'Demam')", dx)
-        Query("INSERT INTO rj_diagpasien (noreg, nobukti, kddiagnosa) VALUES (@p0, 'B2', 'Z'), (@p0, 'B1', @p1), (@p0, 'B1', 'Y')", noreg, dx)
+        Query("INSERT INTO pembayaran (nobayar, noreg, appid, jumlah) VALUES (@p0, @p1, 'RJ', 50000)", noreg, noreg)
+        Assert.True(New Diagnosa() With {.kddiagnosa = dx, .nmdiagnosa = "Demam", .penyakit = True, .urutmorb = 1, .nodtd = "1"}.InsertUpdate())
+        For Each d In {"B2|Z", "B1|" & dx, "B1|Y"}
+            Assert.True(New DiagnosaPasien() With {.Noreg = noreg, .NoBukti = d.Split("|"c)(0), .Kddiagnosa = d.Split("|"c)(1)}.Insert())
+        Next
         Dim r As New Registrasi() With {.NoReg = noreg}
         Dim hd = r.Select_hdTrans_byNoregKdpoli(noreg, poli)
         Assert.Equal(1, hd.Rows.Count)
@@ -187,6 +189,7 @@ Public Class RegistrationTests
         Assert.Equal({second, nama}, {m.NoApp, m.Nama})
         m.SelectOne(DRAVANIXRecStatus.PreviousRecord)
         Assert.Equal({first, nama & "X", "2"}, {m.NoApp, m.Nama, CStr(m.UmurBulan)})
+        m.Nama = nama
         Assert.Equal(2, m.SelectByNoRMNamaTglApp().Rows.Count)
         Assert.Contains(first, m.SelectAll().Rows.Cast(Of DataRow).Select(Function(x) CStr(x("noapp"))))
         m.Batal = True : m.IsRegistrasi = True

@@ -11,7 +11,6 @@ CREATE TABLE IF NOT EXISTS rd_reg (noreg varchar(15) PRIMARY KEY);
 CREATE TABLE IF NOT EXISTS md_reg (noreg varchar(15) PRIMARY KEY);
 CREATE TABLE IF NOT EXISTS mcu_reg (noreg varchar(15) PRIMARY KEY);
 CREATE TABLE IF NOT EXISTS pasien (norm varchar(15) PRIMARY KEY);
-CREATE TABLE IF NOT EXISTS rj_poliklinik (kdpoli varchar(10) PRIMARY KEY);
 CREATE TABLE IF NOT EXISTS stdfielddt (kdfield varchar(50), kduser varchar(50), PRIMARY KEY (kdfield, kduser));
 CREATE TABLE IF NOT EXISTS rj_transhd (noreg varchar(15), nobukti varchar(15), PRIMARY KEY (noreg, nobukti));
 CREATE TABLE IF NOT EXISTS rj_diagpasien (counter bigserial PRIMARY KEY);
@@ -52,7 +51,6 @@ DO $$ DECLARE r record; BEGIN
     ('md_reg', 'norm text'),
     ('mcu_reg', 'norm text, noapp text, tgltrans timestamp, batal boolean'),
     ('pasien', 'nama text'),
-    ('rj_poliklinik', 'nmpoli text'),
     ('stdfielddt', 'nmkduser text'),
     ('rj_transhd', 'kdpoli text, kddokter text'),
     ('rj_diagpasien', 'noreg text, nobukti text, kddiagnosa text, kddokter text'),
@@ -88,7 +86,7 @@ INSERT INTO transactiontype (transactioncode, transactioninitial) VALUES ('601',
 -- One field (named by the caller) of the row a query finds: the Get_Dynamic* procedures.
 CREATE OR REPLACE FUNCTION reg_field(query text, fld text, k1 text, k2 text DEFAULT NULL)
 RETURNS TABLE(value text) LANGUAGE plpgsql AS $$
-BEGIN RETURN QUERY EXECUTE format(query, fld) USING k1, k2; END $$;
+BEGIN RETURN QUERY EXECUTE format(query, lower(fld)) USING k1, k2; END $$;
 
 -- A registration's field, or with pilih = 2 the field of the registration's patient.
 CREATE OR REPLACE FUNCTION reg_regfield(tbl text, noreg text, fld text, pilih integer)
@@ -109,9 +107,6 @@ CREATE OR REPLACE FUNCTION spmd_dynamic_registrasi_selectone(noreg text DEFAULT 
 CREATE OR REPLACE FUNCTION sprm_get_dynamicstdfield(kduser text DEFAULT NULL, kdfield text DEFAULT NULL,
   nmfield text DEFAULT NULL) RETURNS TABLE(value text) LANGUAGE sql AS $$
   SELECT * FROM reg_field('SELECT %I::text FROM stdfielddt WHERE kduser = $1 AND kdfield = $2', $3, $1, $2) $$;
-CREATE OR REPLACE FUNCTION sprm_get_dynamicpoli(kdpoli text DEFAULT NULL, kdfield text DEFAULT NULL)
-RETURNS TABLE(value text) LANGUAGE sql AS $$
-  SELECT * FROM reg_field('SELECT %I::text FROM rj_poliklinik WHERE kdpoli = $1', $2, $1) $$;
 CREATE OR REPLACE FUNCTION sprm_getdynamic_rj_transhd_with_two_parameter(noreg text DEFAULT NULL,
   nobukti text DEFAULT NULL, nmfield text DEFAULT NULL) RETURNS TABLE(value text) LANGUAGE sql AS $$
   SELECT * FROM reg_field('SELECT %I::text FROM rj_transhd WHERE noreg = $1 AND nobukti = $2', $3, $1, $2) $$;
