@@ -320,10 +320,13 @@ Public Class LapRL1
     ' Delete method() 
     Public Overrides Function Delete() As Boolean
         Dim cmdToExecute As SqlCommand = New SqlCommand
-        cmdToExecute.CommandText = "dbo.[RS_RPTRLPELAYANANRI_Delete"
+        cmdToExecute.CommandText = "dbo.[RS_RPTRLPELAYANANRI_Delete]"
         cmdToExecute.CommandType = CommandType.StoredProcedure
         cmdToExecute.Connection = _mainConnection
         Try
+            cmdToExecute.Parameters.Add(New SqlParameter("@spri_bulan", SqlDbType.Char, 4, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _pri_bulan))
+            cmdToExecute.Parameters.Add(New SqlParameter("@spri_tahun", SqlDbType.Char, 4, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _pri_tahun))
+            cmdToExecute.Parameters.Add(New SqlParameter("@spri_kdrptrl", SqlDbType.VarChar, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _pri_kdrptrl))
             _mainConnection.Open()
             cmdToExecute.ExecuteNonQuery()
             Return True

@@ -197,6 +197,7 @@ Public Class LaporanRL
         End Try
         _mainConnection.Close()
         objCmd.Dispose()
+        Return True
     End Function
 
 
@@ -218,6 +219,7 @@ Public Class LaporanRL
         End Try
         _mainConnection.Close()
         objCmd.Dispose()
+        Return True
     End Function
 
 
@@ -465,6 +467,7 @@ Public Class LaporanRL
         End Try
         _mainConnection.Close()
         objCmd.Dispose()
+        Return True
     End Function
 
 #End Region
