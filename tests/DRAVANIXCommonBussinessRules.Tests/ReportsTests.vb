@@ -34,16 +34,16 @@ Public Class ReportsTests
     Public Sub LaporanRL_GeneratesSavesProcessesAndPostsAFormThroughTheMastersProcedures()
         Dim master As DataRow = New LapRL With {.kdtyperl = "001"}.SelectAll_byType().Rows(0)
         Dim year As String = NewKey("").Substring(2)
-        Dim form As New LaporanRL With {.bulan = "01", .bulan2 = "03", .tahun = year, .kdrptrl = "001", .kdlaporan = master("kdlaporan")}
-        form.SP = master("spgenerate")
+        Dim form As New LaporanRL With {.bulan = "01", .bulan2 = "03", .tahun = year, .kdrptrl = "001", .kdlaporan = CStr(master("kdlaporan"))}
+        form.SP = CStr(master("spgenerate"))
         Assert.True(form.Insert())
-        form.SP = master("nmprocedure")
+        form.SP = CStr(master("nmprocedure"))
         form.masuk = 12
         form.kelas1 = 4
         Assert.True(form.Update())
-        form.SP = master("spproses")
+        form.SP = CStr(master("spproses"))
         Assert.True(form.UpdateProses())
-        form.SP = master("spposting")
+        form.SP = CStr(master("spposting"))
         form.posting = True
         Assert.True(form.UpdateStatusPosting())
         Dim saved As DataRow = Query("SELECT nilai->>'masuk' AS masuk, nilai->>'kelas1' AS kelas1, proses, posting FROM rs_laporanrl WHERE tahun = @p0", year).Rows(0)
