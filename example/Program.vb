@@ -1,0 +1,11 @@
+Imports System.Configuration
+
+''' <summary>The caller's part: loads the configuration, runs a few jobs and prints what comes back.</summary>
+Module Program
+
+    Sub Main()
+        ConfigurationManager.GetSection("HisConfiguration")
+        Console.WriteLine("Insurance service URL (setvar BPJS_URL): " & New SetVar().GetValue("BPJS_URL", "RS_"))
+    End Sub
+
+End Module
