@@ -165,9 +165,9 @@ Public Class ItemService
             Case DRAVANIXRecStatus.CurrentRecord
                 myCommand.CommandText = "dbo.[sprs_tarifpelayanan_selectone]"
             Case DRAVANIXRecStatus.NextRecord
-                myCommand.CommandText = "dbo.[sprs_tarifpelayanan_selectone]"
+                myCommand.CommandText = "dbo.[sprs_tarifpelayanan_selectonenext]"
             Case DRAVANIXRecStatus.PreviousRecord
-                myCommand.CommandText = "dbo.[sprs_tarifpelayanan_selectone]"
+                myCommand.CommandText = "dbo.[sprs_tarifpelayanan_selectoneprev]"
         End Select
 
         myCommand.CommandType = CommandType.StoredProcedure

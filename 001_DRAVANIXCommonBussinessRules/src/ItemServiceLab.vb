@@ -70,7 +70,6 @@ Public Class ItemServiceLab
             cmdToExecute.Parameters.AddWithValue("@discmember", _discmember)
             cmdToExecute.Parameters.AddWithValue("@jaminselisih", _jaminselisih)
             cmdToExecute.Parameters.AddWithValue("@persenjm", _persenjm)
-            Dim abc As Integer = _hasil.Length
 
             cmdToExecute.Parameters.AddWithValue("@hasil", _hasil)
             cmdToExecute.Parameters.AddWithValue("@paket", _paket)
@@ -143,7 +142,6 @@ Public Class ItemServiceLab
             cmdToExecute.Parameters.AddWithValue("@discmember", _discmember)
             cmdToExecute.Parameters.AddWithValue("@jaminselisih", _jaminselisih)
             cmdToExecute.Parameters.AddWithValue("@persenjm", _persenjm)
-            Dim abc As Integer = _hasil.Length
 
             cmdToExecute.Parameters.AddWithValue("@hasil", _hasil)
             cmdToExecute.Parameters.AddWithValue("@paket", _paket)
