@@ -19,6 +19,8 @@ static class Rewriter
         Rule(@"(?<![@\w])@(\w+)", m => "@" + m.Groups[1].Value.ToLowerInvariant()),
         Rule(@"\bISNULL\s*\(", m => "COALESCE("),
         Rule(@"\bGETDATE\s*\(\s*\)", m => "LOCALTIMESTAMP"),
+        // CONVERT(VARCHAR[(n)], x, style) -> tsql_convert_varchar(x, style)
+        Rule(@"\bCONVERT\s*\(\s*N?VARCHAR\s*(\(\s*\d+\s*\))?\s*,", m => "tsql_convert_varchar("),
         Top,
     };
 
