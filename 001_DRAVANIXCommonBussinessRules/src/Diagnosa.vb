@@ -124,7 +124,7 @@ Public Class Diagnosa
                                 ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", _
                                 DataRowVersion.Proposed, _penyakit))
 
-            cmd.Parameters.Add(New SqlParameter("@UrutMorb", SqlDbType.Bit, 1, _
+            cmd.Parameters.Add(New SqlParameter("@UrutMorb", SqlDbType.SmallInt, 4, _
                                 ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", _
                                 DataRowVersion.Proposed, _urutmorb))
 

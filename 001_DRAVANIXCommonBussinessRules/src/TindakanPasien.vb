@@ -99,7 +99,7 @@ Public Class TindakanPasien
     End Function
 
     ''' <summary>
-    ''' Rows are selected by the NoReg property value.
+    ''' Rows are selected by the registration number passed as ID.
     ''' </summary>
     Public Function GetTindakanPasienData(ByVal ID As String) As DataTable
         Dim cmdToExecute As SqlCommand
@@ -115,7 +115,7 @@ Public Class TindakanPasien
         'Handle exception if their is problemduring opening the connection
         Try
             'Setting the parameters
-            cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, _strNoReg))
+            cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, ID))
 
             'Open the connection
             _mainConnection.Open()

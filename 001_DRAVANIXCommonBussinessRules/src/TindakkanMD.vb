@@ -284,16 +284,22 @@ Public Class TindakkanMD
         End Set
     End Property
 
-    Public ReadOnly Property TglMulaiOperasi() As Data.SqlTypes.SqlDateTime
+    Public Property TglMulaiOperasi() As Data.SqlTypes.SqlDateTime
         Get
             Return _tglmulaiopr
         End Get
+        Set(ByVal Value As Data.SqlTypes.SqlDateTime)
+            _tglmulaiopr = Value
+        End Set
     End Property
 
-    Public ReadOnly Property TglAkhirOperasi() As Data.SqlTypes.SqlDateTime
+    Public Property TglAkhirOperasi() As Data.SqlTypes.SqlDateTime
         Get
             Return _tglakhiropr
         End Get
+        Set(ByVal Value As Data.SqlTypes.SqlDateTime)
+            _tglakhiropr = Value
+        End Set
     End Property
 
     Public Property JamMulaiOpr() As Data.SqlTypes.SqlString

@@ -304,10 +304,13 @@ Public Class TindakkanRD
 		End Set
 	End Property
 
-	Public ReadOnly Property TglOperasi() As SqlDateTime
+	Public Property TglOperasi() As SqlDateTime
 		Get
 			Return _tglopr
 		End Get
+		Set(ByVal Value As SqlDateTime)
+			_tglopr = Value
+		End Set
 	End Property
 
 	Public Property TglAkhirOperasi() As SqlDateTime

@@ -399,17 +399,23 @@ Public Class TindakkanRI
         End Set
     End Property
 
-    Public ReadOnly Property TglMulaiOperasi() As SqlTypes.SqlDateTime
+    Public Property TglMulaiOperasi() As SqlTypes.SqlDateTime
         Get
             Return _tglmulaioperasi
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglmulaioperasi = Value
+        End Set
 
     End Property
 
-    Public ReadOnly Property TglAkhirOperasi() As SqlTypes.SqlDateTime
+    Public Property TglAkhirOperasi() As SqlTypes.SqlDateTime
         Get
             Return _tglakhiroperasi
         End Get
+        Set(ByVal Value As SqlTypes.SqlDateTime)
+            _tglakhiroperasi = Value
+        End Set
 
     End Property
 
