@@ -5,8 +5,6 @@
 CREATE TABLE IF NOT EXISTS diagnosa (kddiagnosa varchar(10) PRIMARY KEY);
 ALTER TABLE diagnosa ADD COLUMN IF NOT EXISTS nmdiagnosa varchar(225), ADD COLUMN IF NOT EXISTS penyakit boolean,
   ADD COLUMN IF NOT EXISTS urutmorb smallint, ADD COLUMN IF NOT EXISTS nodtd varchar(15);
-CREATE TABLE IF NOT EXISTS setvar (kode varchar(50));
-ALTER TABLE setvar ADD COLUMN IF NOT EXISTS app varchar(10), ADD COLUMN IF NOT EXISTS nilai varchar(255);
 INSERT INTO setvar (kode, app, nilai) SELECT 'kdjnsdiagutama', 'RS_', 'UTAMA'
   WHERE NOT EXISTS (SELECT 1 FROM setvar WHERE kode = 'kdjnsdiagutama' AND app = 'RS_');
 CREATE TABLE IF NOT EXISTS rj_reg (noreg varchar(15));
