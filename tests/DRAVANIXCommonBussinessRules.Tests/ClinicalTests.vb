@@ -141,7 +141,7 @@ Public Class ClinicalTests
         t.TglMulaiOpr = New DateTime(2024, 5, 1, 8, 30, 0) : t.Keterangan = "awal" : t.UsrInsert = "test"
         Assert.True(t.Insert())
         Assert.True(t.Counter > 0)
-        Assert.Equal(New DateTime(2024, 5, 1, 8, 30, 0), CDate(t.GetTindakanPasienData(noreg).Rows(0)("tglmulaiopr")))
+        Assert.Equal(New DateTime(2024, 5, 1, 8, 30, 0), CDate(New TindakanPasien().GetTindakanPasienData(noreg).Rows(0)("tglmulaiopr")))
         t.Keterangan = "ubah" : t.UsrUpdate = "test"
         Assert.True(t.Update())
         Assert.Equal("ubah", t.SelectTindakanByNoRegNNoBukti().Rows(0)("keterangan").ToString())
