@@ -449,7 +449,7 @@ class Session(TcpClient tcp, string pgcs)
 class Col
 {
     readonly byte t;
-    readonly int len, scale;
+    readonly int len, scale, precision;
 
     public Col(Type type, string pgType, IEnumerable<object> values)
     {
@@ -460,6 +460,8 @@ class Col
             : type == typeof(byte[]) ? ((byte)0xA5, vs.All(v => ((byte[])v).Length <= 8000) ? 8000 : 0xFFFF)
             : ((byte)0xE7, vs.All(v => Str(v).Length <= 4000) ? 8000 : 0xFFFF);
         if (t == 0x6A) scale = vs.Select(v => (int)((decimal.GetBits((decimal)v)[3] >> 16) & 0xFF)).DefaultIfEmpty(0).Max();
+        // the smallest precision that holds the column's values, so a value read back fits a parameter of the same type
+        if (t == 0x6A) precision = Math.Min(38, scale + Math.Max(1, vs.Select(v => decimal.Truncate(Math.Abs((decimal)v)).ToString(CultureInfo.InvariantCulture).TrimStart('0').Length).DefaultIfEmpty(1).Max()));
     }
 
     static string Str(object v) => v as string ?? Convert.ToString(v, CultureInfo.InvariantCulture);
@@ -470,7 +472,7 @@ class Col
         if (t is 0xE7 or 0xA5) w.Write((ushort)len);
         if (t == 0xE7) w.Write(Session.Collation);
         if (t is 0x26 or 0x6D or 0x68) w.Write((byte)len);
-        if (t == 0x6A) w.Write(new byte[] { 17, 38, (byte)scale });
+        if (t == 0x6A) w.Write(new byte[] { 17, (byte)precision, (byte)scale });
         if (t == 0x2A) w.Write((byte)7);
     }
 
