@@ -1,6 +1,5 @@
 using System;
 using DRAVANIX.Data.Core.Dal;
-using DRAVANIX.Common.Helper;
 
 namespace DRAVANIX.Medinfras.Data.Service
 {

@@ -1,6 +1,5 @@
 using DRAVANIX.Data.Core.Dal;
 using System;
-using DRAVANIX.Common.Helper;
 
 namespace DRAVANIX.Medinfras.Data.Service
 {

@@ -210,7 +210,6 @@ namespace DRAVANIX.Medinfras.Data.Service
 
             set
             {
-                TotalPrice = value;
             }
         }
 

@@ -1,7 +1,6 @@
 using System;
 using System.Data.SqlClient;
 using DRAVANIX.Medinfras.Data.Service;
-using DRAVANIX.Medinfras.Data.Service.Entity;
 using DRAVANIX.Data.Core.Dal;
 
 namespace DRAVANIX.Medinfras.Data.Service

@@ -2,7 +2,6 @@ using System;
 using System.Data.Common;
 using System.Management;
 using DRAVANIX.Data.Core.Dal;
-using DRAVANIX.Data.Core.Util;
 
 namespace DRAVANIX.Medinfras.Data.Service
 {

@@ -1,4 +1,5 @@
 using System;
+using DRAVANIX.Medinfras.Data.Service;
 namespace DRAVANIX.Valsazo.Data.Service
 {
     /// <summary>

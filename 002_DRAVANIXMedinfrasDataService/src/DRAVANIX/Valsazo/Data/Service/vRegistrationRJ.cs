@@ -1,0 +1,9 @@
+using System;
+
+namespace DRAVANIX.Valsazo.Data.Service
+{
+    [Serializable]
+    public class vRegistrationRJ
+    {
+    }
+}

@@ -1,0 +1,9 @@
+using System;
+
+namespace DRAVANIX.Medinfras.Data.Service
+{
+    [Serializable]
+    public class vRegistrationMD
+    {
+    }
+}
