@@ -114,8 +114,8 @@ Partial Public Class BPJSIntegration
                 _strUmurPelayanan = New String(CType(rujukankelas("peserta")("umur")("umurSaatPelayanan"), Char()))
                 _strUmurNow = New String(CType(rujukankelas("peserta")("umur")("umurSekarang"), Char()))
 
-                _strKdPoliTujuan = New String(CType(rujukankelas("polirujukan")("kode"), Char()))
-                _strNmPoliTujuan = New String(CType(rujukankelas("polirujukan")("nama"), Char()))
+                _strKdPoliTujuan = New String(CType(rujukankelas("poliRujukan")("kode"), Char()))
+                _strNmPoliTujuan = New String(CType(rujukankelas("poliRujukan")("nama"), Char()))
 
                 _strKdRujukan = New String(CType(rujukankelas("provPerujuk")("kode"), Char()))
                 _strNmRujukan = New String(CType(rujukankelas("provPerujuk")("nama"), Char()))
@@ -177,7 +177,7 @@ Partial Public Class BPJSIntegration
             Dim json As String = responseData
             Dim jss As New JavaScriptSerializer()
             Dim dict = jss.Deserialize(Of Dictionary(Of String, Object))(json)
-            Dim metadata = DirectCast(dict("metadata"), Dictionary(Of String, Object))
+            Dim metadata = DirectCast(dict("metaData"), Dictionary(Of String, Object))
             message = New String(CType(metadata("message"), Char()))
             code = New String(CType(metadata("code"), Char()))
 

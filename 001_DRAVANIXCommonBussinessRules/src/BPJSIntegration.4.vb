@@ -42,7 +42,7 @@ Partial Public Class BPJSIntegration
             Dim response As String = localreponse
             Dim objData As New JavaScriptSerializer
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
-            Dim metaData As Dictionary(Of String, Object) = result("metadata")
+            Dim metaData As Dictionary(Of String, Object) = result("metaData")
 
             message = New String(metaData.Item("message"))
             code = New String(metaData.Item("code"))
@@ -269,7 +269,7 @@ Partial Public Class BPJSIntegration
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
-            Dim metaData As Dictionary(Of String, Object) = result("metadata")
+            Dim metaData As Dictionary(Of String, Object) = result("metaData")
             message = New String(metaData.Item("message"))
             code = New String(metaData.Item("code"))
             Dim mapResponse As Dictionary(Of String, Object) = result("response")
@@ -350,7 +350,7 @@ Partial Public Class BPJSIntegration
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
-            Dim metaData As Dictionary(Of String, Object) = result("metadata")
+            Dim metaData As Dictionary(Of String, Object) = result("metaData")
 
             message = New String(metaData.Item("message"))
             code = New String(metaData.Item("code"))

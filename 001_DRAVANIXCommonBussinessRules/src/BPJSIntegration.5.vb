@@ -83,8 +83,8 @@ Partial Public Class BPJSIntegration
             _strKdRujukan = New String(dataProxy("peserta")("provUmum")("kdProvider"))
             _strNmRujukan = New String(dataProxy("peserta")("provUmum")("nmProvider"))
             _strSex = New String(dataProxy("peserta")("sex"))
-            _strnmstatuspeserta = New String(dataProxy("peserta")("statusPeserta")("keterangan"))
-            _strkdstatuspeserta = New String(dataProxy("peserta")("statusPeserta")("kode"))
+            _strStatusPesertaKeterangan = New String(dataProxy("peserta")("statusPeserta")("keterangan"))
+            _strStatusPesertaKode = New String(dataProxy("peserta")("statusPeserta")("kode"))
             _strTglKartu = New String(dataProxy("peserta")("tglCetakKartu"))
             If _strTglKartu = "" Then
                 _strTglKartu = DateTime.Now

@@ -42,7 +42,7 @@ Partial Public Class BPJSIntegration
             Dim jsonData As String = result
             Dim serializer As New Web.Script.Serialization.JavaScriptSerializer()
             Dim dict As Dictionary(Of String, Object) = serializer.Deserialize(Of Dictionary(Of String, Object))(jsonData)
-            Dim metadata As Dictionary(Of String, Object) = CType(dict("metadata"), Dictionary(Of String, Object))
+            Dim metadata As Dictionary(Of String, Object) = CType(dict("metaData"), Dictionary(Of String, Object))
             Dim data As Dictionary(Of String, Object)
 
             Message = New String(CType(metadata("message"), Char()))
@@ -193,7 +193,7 @@ Partial Public Class BPJSIntegration
             Dim jsonData As String = result
             Dim serializer As New Web.Script.Serialization.JavaScriptSerializer()
             Dim dict As Dictionary(Of String, Object) = serializer.Deserialize(Of Dictionary(Of String, Object))(jsonData)
-            Dim metadata As Dictionary(Of String, Object) = CType(dict("metadata"), Dictionary(Of String, Object))
+            Dim metadata As Dictionary(Of String, Object) = CType(dict("metaData"), Dictionary(Of String, Object))
 
             Message = New String(CType(metadata("message"), Char()))
             response_code = New String(CType(metadata("code"), Char()))

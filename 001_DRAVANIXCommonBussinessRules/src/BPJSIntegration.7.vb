@@ -57,10 +57,10 @@ Partial Public Class BPJSIntegration
             builder1.Append("""" + _strTglRujukan + """")
             builder1.Append(",")
             builder1.Append("""noRujukan"":")
-            builder1.Append("""" + _strppkPelayanan + """")
+            builder1.Append("""" + _strNoRujukan + """")
             builder1.Append(",")
             builder1.Append("""ppkRujukan"":")
-            builder1.Append("""" + _strNoRujukan + """")
+            builder1.Append("""" + _strKdRujukan + """")
             builder1.Append("}")
             builder1.Append(",")
             builder1.Append("""catatan"":")
@@ -302,7 +302,7 @@ Partial Public Class BPJSIntegration
             Dim jsonString As String = str
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metadata"), Dictionary(Of String, Object))
+            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
             strError = New String(dict2("message"))
             response = dict("response")
             If response IsNot Nothing Then
@@ -384,7 +384,7 @@ Partial Public Class BPJSIntegration
             Dim jsonString As String = str
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            If HttpResult = 200 Then
+            If HttpResult <> 200 Then
                 _strNoSEP = String.Empty
                 strError = dict("response").ToString
                 str = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", strError, _strTglSep))
@@ -580,7 +580,7 @@ Partial Public Class BPJSIntegration
 
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult = 200 Then
+                If HttpResult <> 200 Then
                     _strNoSEP = String.Empty
                     _strNoSEP = New [String](dict("response"))
                     result = String.Format("{0}|{1}|{2}", "0", "ERROR", strError)
@@ -670,14 +670,14 @@ Partial Public Class BPJSIntegration
             Dim jsonString As String = result
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metadata"), Dictionary(Of String, Object))
+            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
             strError = New String(dict2("message"))
             ErrorCode = New String(dict2("code"))
             response = dict("response")
 
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult = 200 Then
+                If HttpResult <> 200 Then
                     _strNoSEP = String.Empty
                     _strNoSEP = New [String](dict("response"))
                     result = String.Format("{0}|{1}|{2}", "0", "ERROR", strError)

@@ -107,10 +107,7 @@ Partial Public Class BPJSIntegration
             Dim jsondata As String = responseValue
             Dim ser As New JavaScriptSerializer()
             Dim des = ser.Deserialize(Of Dictionary(Of String, Object))(jsondata)
-            ' Keys in the deserialized dictionary are compared exactly, so "metadata" here
-            ' must match the service's spelling letter for letter; the other calls in this
-            ' class read "metaData".
-            Dim metaINFO As Dictionary(Of String, Object) = des("metadata")
+            Dim metaINFO As Dictionary(Of String, Object) = des("metaData")
             Message = New String(metaINFO("message"))
             Dim LISTINFO As String = des("response")
             Message = New String(metaINFO("message"))
@@ -252,7 +249,7 @@ Partial Public Class BPJSIntegration
                 ' whatever the service put in "response", so read strNoRujukan before calling
                 ' this method if the original number is still needed.
                 _strNoRujukan = des("response").ToString
-                If statusCode = 200 Then
+                If statusCode <> 200 Then
                     '-- error
                     _strNoRujukan = String.Empty
                     _strNoRujukan = New String(des("response"))

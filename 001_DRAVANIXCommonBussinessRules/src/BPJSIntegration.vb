@@ -285,10 +285,7 @@ Partial Public Class BPJSIntegration
             Dim json As [String] = responseText
             Dim jss As New System.Web.Script.Serialization.JavaScriptSerializer()
             Dim dict = jss.Deserialize(Of Dictionary(Of [String], Object))(json)
-            ' The dictionaries from JavaScriptSerializer match keys case-sensitively. This
-            ' endpoint's key is "metadata", while the other calls read "metaData"; each
-            ' spelling must match its own service exactly.
-            Dim dictmeta = DirectCast(dict("metadata"), Dictionary(Of [String], Object))
+            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of [String], Object))
             message = New [String](CType(dictmeta("message"), Char()))
             ErrorCode = New [String](CType(dictmeta("code"), Char()))
 
