@@ -352,7 +352,7 @@ Partial Public Class BPJSIntegration
             Dim sParam As String
             Dim objStream As Stream
             httpReq.Method = Net.WebRequestMethods.Http.Post
-            httpReq.ContentType = " Application/x‐www‐form‐urlencoded"
+            httpReq.ContentType = "Application/x-www-form-urlencoded"
             Me.SetRequestHeader(httpReq)
 
             Dim builder1 As New System.Text.StringBuilder

@@ -83,8 +83,8 @@ R("POST", "SEP/aprovalSEP", (a, b, _) =>
 });
 
 // SEP: create, read, change, discharge, delete; visit history; transaction mapping and grouper
-R("POST", "SEP/insert", (a, b, _) => NewSep(b) is { } s ? Ok(s["noSep"]) : No("Peserta tidak ditemukan"));
-R("POST", "SEP/1.1/insert", (a, b, _) => NewSep(b) is { } s ? Ok(new JsonObject { ["sep"] = View(s) }) : No("Peserta tidak ditemukan"));
+R("POST", "SEP/insert", (a, b, _) => NewSep(b) is var (err, s) && err == null ? Ok(s["noSep"]) : No(err));
+R("POST", "SEP/1.1/insert", (a, b, _) => NewSep(b) is var (err, s) && err == null ? Ok(new JsonObject { ["sep"] = View(s) }) : No(err));
 R("GET", "SEP/*", (a, b, _) => seps.TryGetValue(a[0], out var s) ? Ok(View(s)) : No("No. SEP tidak ditemukan"));
 R("PUT", "SEP/1.1/Update", (a, b, _) => ChangeSep(b, "t_sep"));
 R("PUT", "Sep/Update", (a, b, _) => ChangeSep(b, "t_sep"));
@@ -233,18 +233,24 @@ JsonObject SetRuj(JsonObject r, Dictionary<string, string> t)
     return r;
 }
 
-Dictionary<string, string> NewSep(JsonNode b)
+// A SEP names a participant the service holds and, if any, a referral it holds.
+string Invalid(Dictionary<string, string> t, bool create) =>
+    create && P(G(t, "noKartu")) is null ? "Peserta tidak ditemukan"
+    : G(t, "noRujukan") is var nr && nr != "" && !rujukan.Any(r => Eq(r, "noKunjungan", nr)) ? "No. Rujukan tidak ditemukan" : null;
+
+(string, Dictionary<string, string>) NewSep(JsonNode b)
 {
     var t = Flat(b?["request"]?["t_sep"]);
-    if (P(G(t, "noKartu")) is null) return null;
+    if (Invalid(t, true) is { } err) return (err, null);
     t["noSep"] = $"{G(t, "ppkPelayanan")}{DateTime.Now:MMyy}V{++seq:D6}";
-    return seps[t["noSep"]] = t;
+    return (null, seps[t["noSep"]] = t);
 }
 
 (string, string, JsonNode) ChangeSep(JsonNode b, string block)
 {
     var t = Flat(b?["request"]?[block]);
     if (!seps.TryGetValue(G(t, "noSep"), out var s)) return No("No. SEP tidak ditemukan");
+    if (Invalid(t, false) is { } err) return No(err);
     foreach (var (k, v) in t) if (k is not ("noSep" or "noKartu")) s[k] = v;
     return Ok(s["noSep"]);
 }

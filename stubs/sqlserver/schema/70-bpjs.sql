@@ -108,16 +108,16 @@ $$;
 CREATE OR REPLACE FUNCTION sprs_bpjs_selectforvalidationbynokartu(nokartu text DEFAULT NULL, apptujuan text DEFAULT NULL,
   tgl timestamp DEFAULT NULL)
 RETURNS TABLE(noreg text, asalpasien text, norm text, nokartu text, nama text, nosep text, tglsep timestamp,
-  kdpoliklinik text, nmpoliklinik text) LANGUAGE sql AS $$
-  SELECT r.noreg, r.asalpasien, r.norm, r.nokartu, r.nama, r.nosep, r.tglsep, r.kdpoliklinik, r.nmpoliklinik
+  kdpoliklinik text, nmpoliklinik text, tglpulang timestamp, printcount numeric) LANGUAGE sql AS $$
+  SELECT r.noreg, r.asalpasien, r.norm, r.nokartu, r.nama, r.nosep, r.tglsep, r.kdpoliklinik, r.nmpoliklinik, r.tglpulang, r.printcount
   FROM bpjs_reg r WHERE trim(r.nokartu) = trim($1) AND r.asalpasien = $2 AND r.tglsep::date = $3::date AND NOT r.isdeleted;
 $$;
 
 CREATE OR REPLACE FUNCTION sprs_bpjs_selectforvalidation(norm text DEFAULT NULL, apptujuan text DEFAULT NULL,
   tgl timestamp DEFAULT NULL)
 RETURNS TABLE(noreg text, asalpasien text, norm text, nokartu text, nama text, nosep text, tglsep timestamp,
-  kdpoliklinik text, nmpoliklinik text) LANGUAGE sql AS $$
-  SELECT r.noreg, r.asalpasien, r.norm, r.nokartu, r.nama, r.nosep, r.tglsep, r.kdpoliklinik, r.nmpoliklinik
+  kdpoliklinik text, nmpoliklinik text, tglpulang timestamp, printcount numeric) LANGUAGE sql AS $$
+  SELECT r.noreg, r.asalpasien, r.norm, r.nokartu, r.nama, r.nosep, r.tglsep, r.kdpoliklinik, r.nmpoliklinik, r.tglpulang, r.printcount
   FROM bpjs_reg r WHERE trim(r.norm) = trim($1) AND r.asalpasien = $2 AND r.tglsep::date = $3::date AND NOT r.isdeleted;
 $$;
 
