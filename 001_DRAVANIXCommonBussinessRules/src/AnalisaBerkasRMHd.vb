@@ -319,5 +319,22 @@ Public Class AnalisaBerkasRMHd
 #End Region
 
     Public Overrides Function SelectAll() As System.Data.DataTable
+        Dim cmdToExecute As SqlCommand = New SqlCommand
+        cmdToExecute.CommandText = "spri_hdanalisarm_SelectAll"
+        cmdToExecute.CommandType = CommandType.StoredProcedure
+        Dim dt As DataTable = New DataTable("ri_hdanalisarm")
+        Dim adapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+        cmdToExecute.Connection = _mainConnection
+        Try
+            _mainConnection.Open()
+            adapter.Fill(dt)
+            Return dt
+        Catch ex As Exception
+            ExceptionManager.Publish(ex)
+        Finally
+            _mainConnection.Close()
+            cmdToExecute.Dispose()
+            adapter.Dispose()
+        End Try
     End Function
 End Class

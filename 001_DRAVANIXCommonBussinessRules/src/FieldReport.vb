@@ -90,7 +90,7 @@ Public Class FieldReport
             _mainConnection.Open()
 
             command.ExecuteNonQuery()
-
+            Return True
         Catch ex As Exception
             ExceptionManager.Publish(ex)
 
@@ -120,6 +120,7 @@ Public Class FieldReport
 
             _mainConnection.Open()
             command.ExecuteNonQuery()
+            Return True
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally

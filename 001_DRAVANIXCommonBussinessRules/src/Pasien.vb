@@ -285,7 +285,7 @@ Public Class Pasien
             ' KunjunganRjKe and TglAkhirKunjunganRj are sent exactly as they stand. Nothing
             ' here raises the count or stamps the date, so the caller must set both first.
             .Parameters.Add(New SqlClient.SqlParameter("@kunjunganrjke", SqlDbType.Int, 5, ParameterDirection.Input, True, 0, 0, Nothing, DataRowVersion.Proposed, KunjunganRjKe))
-            .Parameters.Add(New SqlClient.SqlParameter("@tglakhkunjunganrj", SqlDbType.DateTime, 8, ParameterDirection.Input, True, 0, 0, Nothing, DataRowVersion.Current, TglAkhirKunjunganRj))
+            .Parameters.Add(New SqlClient.SqlParameter("@tglakhirkunjunganrj", SqlDbType.DateTime, 8, ParameterDirection.Input, True, 0, 0, Nothing, DataRowVersion.Current, TglAkhirKunjunganRj))
         End With
 
         Try
@@ -860,8 +860,8 @@ Public Class Pasien
             .CommandType = CommandType.StoredProcedure
             .CommandText = "sprs_IsNameExist2"
             .Connection = _mainConnection
-            .Parameters.Add("@NAMA", _strNama)
-            .Parameters.Add("@TGLLAHIR", _strtgllahir)
+            .Parameters.Add("@NAMA", nama)
+            .Parameters.Add("@TGLLAHIR", tgllahir)
         End With
         Try
             _mainConnection.Open()
@@ -1783,6 +1783,15 @@ Public Class Pasien
         Set(ByVal Value As SqlString)
 
             _strtgllahir = Value
+        End Set
+    End Property
+
+    Public Property NmPhoto() As SqlString
+        Get
+            Return _NmPhoto
+        End Get
+        Set(ByVal Value As SqlString)
+            _NmPhoto = Value
         End Set
     End Property
 

@@ -49,16 +49,17 @@ Public NotInheritable Class saveerror
         Dim _da As New SqlDataAdapter(_cmd)
         _cmd.Connection = cn
         Try
-            _cmd.Parameters.Add(New SqlParameter("@modul", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, _modul))
-            _cmd.Parameters.Add(New SqlParameter("@ndate", SqlDbType.DateTime, 8, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, _ndate))
+            _cmd.Parameters.Add(New SqlParameter("@modul", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, modul))
+            _cmd.Parameters.Add(New SqlParameter("@ndate", SqlDbType.DateTime, 8, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, ndate))
             cn.Open()
             _cmd.ExecuteNonQuery()
         Catch ex As Exception
             ExceptionManager.Publish(ex)
-        End Try
+        Finally
         cn.Close()
         _cmd.Dispose()
         _da.Dispose()
+        End Try
     End Function
 
     ''' <summary>
@@ -82,11 +83,11 @@ Public NotInheritable Class saveerror
             _cmd.ExecuteNonQuery()
         Catch ex As Exception
             ExceptionManager.Publish(ex)
-        End Try
-        ' Cleanup sits after the Try block, so it runs once the exception has been published.
+        Finally
         cn.Close()
         _cmd.Dispose()
         _da.Dispose()
+        End Try
     End Function
 
 #Region "Property Implementations"
