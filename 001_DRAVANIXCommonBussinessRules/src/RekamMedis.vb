@@ -330,7 +330,7 @@ Public Class RekamMedis
                     & "UNION ALL " _
                     & "SELECT         d.Noreg, d.KdBarang AS KdLayan, i.NmDesc1 AS NmLayan,  '' AS KdDokter, '' AS NmDokter,  d.Qty, " _
                     & "       (SELECT nmkduser FROM stdfielddt WHERE kdfield='SATUAN' AND kduser=i.satuankc) AS nmsatuan " _
-                    & "FROM         md_dttrobatrj d INNER JOIN fm_item i ON d.kdbarang=i.kdbarang " _
+                    & "FROM         md_dttrobat d INNER JOIN fm_item i ON d.kdbarang=i.kdbarang " _
                     & "WHERE         noreg = @noreg"
             Case "03"
                 cmd.CommandText = "SELECT d.Noreg, d.KdBarang AS KdLayan, i.NmBarang1 AS NmLayan, '' AS KdDokter, '' AS NmDokter, d.QtyPakai AS Qty, " _
