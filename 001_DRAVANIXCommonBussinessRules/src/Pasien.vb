@@ -824,7 +824,7 @@ Public Class Pasien
             ' These parameters take their type from the SqlString values and go as NVarChar. A
             ' field still Null is sent as SQL NULL.
             .Parameters.Add("@NAMA", _strNama)
-            .Parameters.Add("@MARGA", _strMarga)
+            .Parameters.Add("@MARGA ", _strMarga)
             ' The birth date goes as the text in strtgllahir, not as TglLahir. Its format must
             ' therefore be one the procedure can compare.
             .Parameters.Add("@TGLLAHIR", _strtgllahir)

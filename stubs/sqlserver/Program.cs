@@ -34,7 +34,7 @@ static class Program
 
 record P(string Name, bool Out, object Value, Type Type)
 {
-    public string Key => Name.TrimStart('@').ToLowerInvariant();
+    public string Key => Name.TrimStart('@').TrimEnd().ToLowerInvariant();
 }
 
 record ResultSet(string[] Names, Type[] Types, string[] PgTypes, List<object[]> Rows);

@@ -21,6 +21,8 @@ static class Rewriter
         Rule(@"\bGETDATE\s*\(\s*\)", m => "LOCALTIMESTAMP"),
         // CONVERT(VARCHAR[(n)], x, style) -> tsql_convert_varchar(x, style)
         Rule(@"\bCONVERT\s*\(\s*N?VARCHAR\s*(\(\s*\d+\s*\))?\s*,", m => "tsql_convert_varchar("),
+        // alias = CASE ... END in a select list -> CASE ... END AS alias
+        Rule(@"(?<=(?:,|\bSELECT)\s*)(\w+)\s*=\s*(CASE\b[\s\S]*?\bEND\b)", m => m.Groups[2].Value + " AS " + m.Groups[1].Value),
         Top,
     };
 
