@@ -263,14 +263,6 @@ Public Class Instansi
                 cmd.Parameters.AddWithValue("@kdcito", _kdcito)
                 cmd.Parameters.AddWithValue("@kdpenyulit", _kdpenyulit)
                 cmd.Parameters.AddWithValue("@istariffix", _isTarifFix)
-            End If
-            _mainConnection.Open()
-            cmd.ExecuteNonQuery()
-            If allFields Then
-                ' The mark-up by institution settings are written by their own procedure.
-                cmd.CommandText = "sp_instansi_update_markupinst"
-                cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@kdinstansi", _kdinstansi)
                 cmd.Parameters.AddWithValue("@ismarkupinstri", _IsMarkUpInstRI)
                 cmd.Parameters.AddWithValue("@ismarkupinstrj", _IsMarkUpInstRJ)
                 cmd.Parameters.AddWithValue("@ismarkupinstrd", _IsMarkUpInstRD)
@@ -285,8 +277,9 @@ Public Class Instansi
                 cmd.Parameters.AddWithValue("@markupinstmcu", _MarkUpInstMCU)
                 cmd.Parameters.AddWithValue("@markupinstfm", _MarkUpInstFM)
                 cmd.Parameters.AddWithValue("@markupinstlg", _MarkUpInstLG)
-                cmd.ExecuteNonQuery()
             End If
+            _mainConnection.Open()
+            cmd.ExecuteNonQuery()
             Return True
         Catch ex As Exception
             ExceptionManager.Publish(ex)

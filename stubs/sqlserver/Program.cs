@@ -344,9 +344,12 @@ class Session(TcpClient tcp, string pgcs)
     {
         var fn = Regex.Replace(name.Replace("[", "").Replace("]", ""), @"^dbo\.", "", RegexOptions.IgnoreCase).ToLowerInvariant();
         var args = ps.Where(p => !(p.Out && p.Value is DBNull)).ToList();
-        current = $"SELECT * FROM {fn}({string.Join(", ", args.Select((p, i) => $"\"{p.Key}\" => ${i + 1}"))})";
+        // a PostgreSQL function takes at most 100 arguments: a longer call hands them over as one jsonb "params"
+        var many = args.Count > 100;
+        current = many ? $"SELECT * FROM {fn}(params => $1::jsonb)" : $"SELECT * FROM {fn}({string.Join(", ", args.Select((p, i) => $"\"{p.Key}\" => ${i + 1}"))})";
         using var cmd = new NpgsqlCommand(current, db);
-        foreach (var p in args) cmd.Parameters.Add(new NpgsqlParameter { Value = Lit(p.Value), NpgsqlDbType = NpgsqlDbType.Unknown });
+        if (many) cmd.Parameters.Add(new NpgsqlParameter { Value = new System.Text.Json.Nodes.JsonObject(args.Select(p => KeyValuePair.Create(p.Key, (System.Text.Json.Nodes.JsonNode?)(Lit(p.Value) as string)))).ToJsonString(), NpgsqlDbType = NpgsqlDbType.Unknown });
+        else foreach (var p in args) cmd.Parameters.Add(new NpgsqlParameter { Value = Lit(p.Value), NpgsqlDbType = NpgsqlDbType.Unknown });
         ResultSet set;
         using (var rd = cmd.ExecuteReader()) set = ReadSets(rd).FirstOrDefault();
         bool isVoid = set == null || set.PgTypes[0] == "void";

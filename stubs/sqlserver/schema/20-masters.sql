@@ -329,110 +329,19 @@ ALTER TABLE instansi
   ADD COLUMN IF NOT EXISTS markupinstmd double precision, ADD COLUMN IF NOT EXISTS markupinstmcu double precision,
   ADD COLUMN IF NOT EXISTS markupinstfm double precision, ADD COLUMN IF NOT EXISTS markupinstlg double precision,
   ADD COLUMN IF NOT EXISTS istariffix boolean;
-CREATE OR REPLACE FUNCTION sp_instansi_insert(
-  kdinstansi text DEFAULT NULL, nminstansi text DEFAULT NULL, kdtipe text DEFAULT NULL, kdofficer text DEFAULT NULL,
-  contactperson text DEFAULT NULL, nohpcperson text DEFAULT NULL, almtinstansi text DEFAULT NULL, notelp text DEFAULT NULL,
-  nofax text DEFAULT NULL, jatahkls boolean DEFAULT NULL, tglmulai timestamp DEFAULT NULL, tglakhir timestamp DEFAULT NULL,
-  keterangan text DEFAULT NULL, kdaccount text DEFAULT NULL, ringkasan text DEFAULT NULL, nokontrak text DEFAULT NULL,
-  isbiayaservice boolean DEFAULT NULL, isbiayaserviceglobal boolean DEFAULT NULL, isbiayaservicepersen boolean DEFAULT NULL,
-  persenservice double precision DEFAULT NULL, amountservice numeric DEFAULT NULL, isbiayaadm boolean DEFAULT NULL,
-  isadmglobal boolean DEFAULT NULL, isadmpersen boolean DEFAULT NULL, persenadm double precision DEFAULT NULL,
-  amountadm numeric DEFAULT NULL, aktif boolean DEFAULT NULL, markuprj double precision DEFAULT NULL,
-  markupri double precision DEFAULT NULL, markuprd double precision DEFAULT NULL, markupbbs double precision DEFAULT NULL,
-  kdpos text DEFAULT NULL, kelurahan text DEFAULT NULL, kecamatan text DEFAULT NULL, dati2 text DEFAULT NULL,
-  afterdisc boolean DEFAULT NULL, jaminobat boolean DEFAULT NULL, jaminselisih boolean DEFAULT NULL,
-  amountdisc numeric DEFAULT NULL, persendisc double precision DEFAULT NULL, contactperson2 text DEFAULT NULL,
-  almtinstansi2 text DEFAULT NULL, discall boolean DEFAULT NULL, jmdiscobat double precision DEFAULT NULL,
-  tipetr text DEFAULT NULL, kontrakri boolean DEFAULT NULL, kontrakrd boolean DEFAULT NULL, kontrakgigi boolean DEFAULT NULL,
-  blacklist boolean DEFAULT NULL, jaminobatrj boolean DEFAULT NULL, jmdiscobatrj double precision DEFAULT NULL,
-  jaminobatrd boolean DEFAULT NULL, jmdiscobatrd double precision DEFAULT NULL, kontrakrj boolean DEFAULT NULL,
-  kontrakmcu boolean DEFAULT NULL, kontrakbersalin boolean DEFAULT NULL, kdjntarif text DEFAULT NULL,
-  tglupdate timestamp DEFAULT NULL, usrupdate text DEFAULT NULL, tagihanminrj numeric DEFAULT NULL,
-  tagihanminri numeric DEFAULT NULL, tagihanminrd numeric DEFAULT NULL, jaminri boolean DEFAULT NULL,
-  jaminrj boolean DEFAULT NULL, jaminrd boolean DEFAULT NULL, jaminmcu boolean DEFAULT NULL, kdmarkupri text DEFAULT NULL,
-  kdmarkuprj text DEFAULT NULL, kdmarkuprd text DEFAULT NULL, jasatotal boolean DEFAULT NULL, jaminlg boolean DEFAULT NULL,
-  markuplg double precision DEFAULT NULL, kdmarkuplg text DEFAULT NULL, kdinstansihd text DEFAULT NULL,
-  kontrakmd boolean DEFAULT NULL, jmdiskonri double precision DEFAULT NULL, jmdiskonrj double precision DEFAULT NULL,
-  jmdiskonrd double precision DEFAULT NULL, jmdiskonmd double precision DEFAULT NULL,
-  jmdiskonmcu double precision DEFAULT NULL, jaminmd boolean DEFAULT NULL, jaminobatmd boolean DEFAULT NULL,
-  kdmarkupmd text DEFAULT NULL, markupmd double precision DEFAULT NULL, jmdiscobatmd double precision DEFAULT NULL,
-  kdcito text DEFAULT NULL, kdpenyulit text DEFAULT NULL, istariffix boolean DEFAULT NULL)
-RETURNS void LANGUAGE sql AS $$
-  INSERT INTO instansi (
-    kdinstansi, nminstansi, kdtipe, kdofficer, contactperson, nohpcperson, almtinstansi, notelp, nofax, jatahkls, tglmulai,
-    tglakhir, keterangan, kdaccount, ringkasan, nokontrak, isbiayaservice, isbiayaserviceglobal, isbiayaservicepersen,
-    persenservice, amountservice, isbiayaadm, isadmglobal, isadmpersen, persenadm, amountadm, aktif, markuprj, markupri,
-    markuprd, markupbbs, kdpos, kelurahan, kecamatan, dati2, afterdisc, jaminobat, jaminselisih, amountdisc, persendisc,
-    contactperson2, almtinstansi2, discall, jmdiscobat, tipetr, kontrakri, kontrakrd, kontrakgigi, blacklist, jaminobatrj,
-    jmdiscobatrj, jaminobatrd, jmdiscobatrd, kontrakrj, kontrakmcu, kontrakbersalin, kdjntarif, tglupdate, usrupdate,
-    tagihanminrj, tagihanminri, tagihanminrd, jaminri, jaminrj, jaminrd, jaminmcu, kdmarkupri, kdmarkuprj, kdmarkuprd,
-    jasatotal, jaminlg, markuplg, kdmarkuplg, kdinstansihd, kontrakmd, jmdiskonri, jmdiskonrj, jmdiskonrd, jmdiskonmd,
-    jmdiskonmcu, jaminmd, jaminobatmd, kdmarkupmd, markupmd, jmdiscobatmd, kdcito, kdpenyulit, istariffix)
-  VALUES (
-    $1, $2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15, $16, $17, $18, $19, $20, $21, $22, $23, $24, $25, $26,
-    $27, $28, $29, $30, $31, $32, $33, $34, $35, $36, $37, $38, $39, $40, $41, $42, $43, $44, $45, $46, $47, $48, $49, $50,
-    $51, $52, $53, $54, $55, $56, $57, $58, $59, $60, $61, $62, $63, $64, $65, $66, $67, $68, $69, $70, $71, $72, $73, $74,
-    $75, $76, $77, $78, $79, $80, $81, $82, $83, $84, $85, $86, $87, $88) $$;
-CREATE OR REPLACE FUNCTION sp_instansi_update(
-  kdinstansi text DEFAULT NULL, nminstansi text DEFAULT NULL, kdtipe text DEFAULT NULL, kdofficer text DEFAULT NULL,
-  contactperson text DEFAULT NULL, nohpcperson text DEFAULT NULL, almtinstansi text DEFAULT NULL, notelp text DEFAULT NULL,
-  nofax text DEFAULT NULL, jatahkls boolean DEFAULT NULL, tglmulai timestamp DEFAULT NULL, tglakhir timestamp DEFAULT NULL,
-  keterangan text DEFAULT NULL, kdaccount text DEFAULT NULL, ringkasan text DEFAULT NULL, nokontrak text DEFAULT NULL,
-  isbiayaservice boolean DEFAULT NULL, isbiayaserviceglobal boolean DEFAULT NULL, isbiayaservicepersen boolean DEFAULT NULL,
-  persenservice double precision DEFAULT NULL, amountservice numeric DEFAULT NULL, isbiayaadm boolean DEFAULT NULL,
-  isadmglobal boolean DEFAULT NULL, isadmpersen boolean DEFAULT NULL, persenadm double precision DEFAULT NULL,
-  amountadm numeric DEFAULT NULL, aktif boolean DEFAULT NULL, markuprj double precision DEFAULT NULL,
-  markupri double precision DEFAULT NULL, markuprd double precision DEFAULT NULL, markupbbs double precision DEFAULT NULL,
-  kdpos text DEFAULT NULL, kelurahan text DEFAULT NULL, kecamatan text DEFAULT NULL, dati2 text DEFAULT NULL,
-  afterdisc boolean DEFAULT NULL, jaminobat boolean DEFAULT NULL, jaminselisih boolean DEFAULT NULL,
-  amountdisc numeric DEFAULT NULL, persendisc double precision DEFAULT NULL, contactperson2 text DEFAULT NULL,
-  almtinstansi2 text DEFAULT NULL, discall boolean DEFAULT NULL, jmdiscobat double precision DEFAULT NULL,
-  tipetr text DEFAULT NULL, kontrakri boolean DEFAULT NULL, kontrakrd boolean DEFAULT NULL, kontrakgigi boolean DEFAULT NULL,
-  blacklist boolean DEFAULT NULL, jaminobatrj boolean DEFAULT NULL, jmdiscobatrj double precision DEFAULT NULL,
-  jaminobatrd boolean DEFAULT NULL, jmdiscobatrd double precision DEFAULT NULL, kontrakrj boolean DEFAULT NULL,
-  kontrakmcu boolean DEFAULT NULL, kontrakbersalin boolean DEFAULT NULL, kdjntarif text DEFAULT NULL,
-  tglupdate timestamp DEFAULT NULL, usrupdate text DEFAULT NULL, tagihanminrj numeric DEFAULT NULL,
-  tagihanminri numeric DEFAULT NULL, tagihanminrd numeric DEFAULT NULL, jaminri boolean DEFAULT NULL,
-  jaminrj boolean DEFAULT NULL, jaminrd boolean DEFAULT NULL, jaminmcu boolean DEFAULT NULL, kdmarkupri text DEFAULT NULL,
-  kdmarkuprj text DEFAULT NULL, kdmarkuprd text DEFAULT NULL, jasatotal boolean DEFAULT NULL, jaminlg boolean DEFAULT NULL,
-  markuplg double precision DEFAULT NULL, kdmarkuplg text DEFAULT NULL, kdinstansihd text DEFAULT NULL,
-  kontrakmd boolean DEFAULT NULL, jmdiskonri double precision DEFAULT NULL, jmdiskonrj double precision DEFAULT NULL,
-  jmdiskonrd double precision DEFAULT NULL, jmdiskonmd double precision DEFAULT NULL,
-  jmdiskonmcu double precision DEFAULT NULL, jaminmd boolean DEFAULT NULL, jaminobatmd boolean DEFAULT NULL,
-  kdmarkupmd text DEFAULT NULL, markupmd double precision DEFAULT NULL, jmdiscobatmd double precision DEFAULT NULL,
-  kdcito text DEFAULT NULL, kdpenyulit text DEFAULT NULL, istariffix boolean DEFAULT NULL)
-RETURNS void LANGUAGE sql AS $$
-  UPDATE instansi SET (
-    nminstansi, kdtipe, kdofficer, contactperson, nohpcperson, almtinstansi, notelp, nofax, jatahkls, tglmulai, tglakhir,
-    keterangan, kdaccount, ringkasan, nokontrak, isbiayaservice, isbiayaserviceglobal, isbiayaservicepersen, persenservice,
-    amountservice, isbiayaadm, isadmglobal, isadmpersen, persenadm, amountadm, aktif, markuprj, markupri, markuprd,
-    markupbbs, kdpos, kelurahan, kecamatan, dati2, afterdisc, jaminobat, jaminselisih, amountdisc, persendisc,
-    contactperson2, almtinstansi2, discall, jmdiscobat, tipetr, kontrakri, kontrakrd, kontrakgigi, blacklist, jaminobatrj,
-    jmdiscobatrj, jaminobatrd, jmdiscobatrd, kontrakrj, kontrakmcu, kontrakbersalin, kdjntarif, tglupdate, usrupdate,
-    tagihanminrj, tagihanminri, tagihanminrd, jaminri, jaminrj, jaminrd, jaminmcu, kdmarkupri, kdmarkuprj, kdmarkuprd,
-    jasatotal, jaminlg, markuplg, kdmarkuplg, kdinstansihd, kontrakmd, jmdiskonri, jmdiskonrj, jmdiskonrd, jmdiskonmd,
-    jmdiskonmcu, jaminmd, jaminobatmd, kdmarkupmd, markupmd, jmdiscobatmd, kdcito, kdpenyulit, istariffix)
-  = ROW(
-    $2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15, $16, $17, $18, $19, $20, $21, $22, $23, $24, $25, $26, $27,
-    $28, $29, $30, $31, $32, $33, $34, $35, $36, $37, $38, $39, $40, $41, $42, $43, $44, $45, $46, $47, $48, $49, $50, $51,
-    $52, $53, $54, $55, $56, $57, $58, $59, $60, $61, $62, $63, $64, $65, $66, $67, $68, $69, $70, $71, $72, $73, $74, $75,
-    $76, $77, $78, $79, $80, $81, $82, $83, $84, $85, $86, $87, $88)
-  WHERE kdinstansi = $1 $$;
--- Written right after sp_instansi_insert/update (PostgreSQL functions take at most 100 arguments).
-CREATE OR REPLACE FUNCTION sp_instansi_update_markupinst(
-  kdinstansi text DEFAULT NULL, ismarkupinstri boolean DEFAULT NULL, ismarkupinstrj boolean DEFAULT NULL,
-  ismarkupinstrd boolean DEFAULT NULL, ismarkupinstmd boolean DEFAULT NULL, ismarkupinstmcu boolean DEFAULT NULL,
-  ismarkupinstfm boolean DEFAULT NULL, ismarkupinstlg boolean DEFAULT NULL, markupinstri double precision DEFAULT NULL,
-  markupinstrj double precision DEFAULT NULL, markupinstrd double precision DEFAULT NULL,
-  markupinstmd double precision DEFAULT NULL, markupinstmcu double precision DEFAULT NULL,
-  markupinstfm double precision DEFAULT NULL, markupinstlg double precision DEFAULT NULL)
-RETURNS void LANGUAGE sql AS $$
-  UPDATE instansi SET (
-    ismarkupinstri, ismarkupinstrj, ismarkupinstrd, ismarkupinstmd, ismarkupinstmcu, ismarkupinstfm, ismarkupinstlg,
-    markupinstri, markupinstrj, markupinstrd, markupinstmd, markupinstmcu, markupinstfm, markupinstlg)
-  = ROW(
-    $2, $3, $4, $5, $6, $7, $8, $9, $10, $11, $12, $13, $14, $15)
-  WHERE kdinstansi = $1 $$;
+-- Instansi.Insert and Update send more than 100 parameters, which the stand-in hands over as one jsonb "params"
+-- (names as the columns).
+DROP FUNCTION IF EXISTS sp_instansi_insert, sp_instansi_update, sp_instansi_update_markupinst;
+CREATE FUNCTION sp_instansi_insert(params jsonb) RETURNS void LANGUAGE sql AS $$
+  INSERT INTO instansi SELECT * FROM jsonb_populate_record(NULL::instansi, params) $$;
+CREATE FUNCTION sp_instansi_update(params jsonb) RETURNS void LANGUAGE plpgsql AS $$
+DECLARE r instansi;
+BEGIN
+  SELECT * INTO r FROM instansi WHERE kdinstansi = params->>'kdinstansi';
+  IF NOT FOUND THEN RETURN; END IF;
+  DELETE FROM instansi WHERE kdinstansi = r.kdinstansi;
+  INSERT INTO instansi SELECT * FROM jsonb_populate_record(r, params);
+END $$;
 CREATE OR REPLACE FUNCTION sp_instansi_delete(kdinstansi text DEFAULT NULL)
 RETURNS void LANGUAGE sql AS $$ DELETE FROM instansi WHERE kdinstansi = $1 $$;
 CREATE OR REPLACE FUNCTION sp_instansi_selectall() RETURNS SETOF instansi LANGUAGE sql AS $$
