@@ -151,8 +151,7 @@ Public Class Diagnosa
     End Function
 
     ''' <summary>
-    ''' Not an override. It sends the same five fields as Insert to sprs_diagnosa_insertupdate,
-    ''' with urutmorb typed as SmallInt.
+    ''' Not an override. It sends the same five fields as Insert to sprs_diagnosa_insertupdate.
     ''' </summary>
     Public Function InsertUpdate() As Boolean
         Dim result As Boolean = False

@@ -549,7 +549,7 @@ Public Class DiagnosaPasien
         End Get
         Set(ByVal Value As SqlString)
             If Value.IsNull Then
-                Throw New ArgumentOutOfRangeException("ClausaKecelakaan", "ClausaKecelakaan can't be NULL")
+                Throw New ArgumentOutOfRangeException("Norm", "Norm can't be NULL")
             Else
                 _kdDiagClausa = Value
             End If

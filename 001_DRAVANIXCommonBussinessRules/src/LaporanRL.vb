@@ -191,8 +191,6 @@ Public Class LaporanRL
             _mainConnection.Open()
             objCmd.ExecuteNonQuery()
         Catch ex As Exception
-            ' The exception is published and swallowed, and execution carries on to the Close
-            ' below.
             ExceptionManager.Publish(ex)
         End Try
         _mainConnection.Close()

@@ -1791,6 +1791,9 @@ Public Class Pasien
             Return _NmPhoto
         End Get
         Set(ByVal Value As SqlString)
+            If Value.IsNull Then
+                Throw (New ArgumentOutOfRangeException("NmPhoto", "NmPhoto can't be NULL"))
+            End If
             _NmPhoto = Value
         End Set
     End Property

@@ -795,8 +795,8 @@ Public Class RegistrasiRi
     End Property
 
     ''' <summary>
-    ''' Setting Batal does not record who cancelled or when. Usrbatal is a separate property, and
-    ''' Tglbatal has no setter.
+    ''' Setting Batal does not record who cancelled or when. Usrbatal and Tglbatal are separate
+    ''' properties.
     ''' </summary>
     Public Property Batal() As SqlTypes.SqlBoolean
         Get

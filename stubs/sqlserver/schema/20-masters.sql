@@ -331,7 +331,7 @@ ALTER TABLE instansi
   ADD COLUMN IF NOT EXISTS istariffix boolean;
 -- Instansi.Insert and Update send more than 100 parameters, which the stand-in hands over as one jsonb "params"
 -- (names as the columns).
-DROP FUNCTION IF EXISTS sp_instansi_insert, sp_instansi_update, sp_instansi_update_markupinst;
+DROP FUNCTION IF EXISTS sp_instansi_insert, sp_instansi_update;
 CREATE FUNCTION sp_instansi_insert(params jsonb) RETURNS void LANGUAGE sql AS $$
   INSERT INTO instansi SELECT * FROM jsonb_populate_record(NULL::instansi, params) $$;
 CREATE FUNCTION sp_instansi_update(params jsonb) RETURNS void LANGUAGE plpgsql AS $$

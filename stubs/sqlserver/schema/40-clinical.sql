@@ -5,8 +5,6 @@
 CREATE TABLE IF NOT EXISTS diagnosa (kddiagnosa varchar(10) PRIMARY KEY);
 ALTER TABLE diagnosa ADD COLUMN IF NOT EXISTS nmdiagnosa varchar(225), ADD COLUMN IF NOT EXISTS penyakit boolean,
   ADD COLUMN IF NOT EXISTS urutmorb smallint, ADD COLUMN IF NOT EXISTS nodtd varchar(15);
-INSERT INTO setvar (kode, app, nilai) SELECT 'kdjnsdiagutama', 'RS_', 'UTAMA'
-  WHERE NOT EXISTS (SELECT 1 FROM setvar WHERE kode = 'kdjnsdiagutama' AND app = 'RS_');
 CREATE TABLE IF NOT EXISTS rj_reg (noreg varchar(15));
 ALTER TABLE rj_reg ADD COLUMN IF NOT EXISTS norm varchar(15), ADD COLUMN IF NOT EXISTS tglregistrasi timestamp;
 CREATE TABLE IF NOT EXISTS rd_reg (noreg varchar(15));
