@@ -118,6 +118,7 @@ Public Class BpjsIntegrationTests
         c.GetPesertaVclaimByNoSEP(b.strNoSEP)
         Assert.Equal("naik kelas", c.strCatatan) : Assert.Equal("2", c.strKdJnsPeserta)
         Assert.Equal("1|OK|OK", b.DeleteVclaimSEP())
+        Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(b.strNoSEP))
     End Sub
 
     <Fact>

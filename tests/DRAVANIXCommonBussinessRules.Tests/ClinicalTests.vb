@@ -33,10 +33,12 @@ Public Class ClinicalTests
         row = ri.SelectAll().Select("kddiagnosa = '" & kd2 & "'")(0)
         Assert.Equal("Paratyphoid", row("nmdiagnosa").ToString())
         Assert.True(ri.Delete())
+        Assert.DoesNotContain(kd2, Values(ri.SelectAll(), "kddiagnosa"))
+        Assert.True(ri.Insert())
+        Assert.Equal("Paratyphoid", ri.SelectAll().Select("kddiagnosa = '" & kd2 & "'")(0)("nmdiagnosa"))
         d.kddiagnosa = kd
         Assert.True(d.Delete())
         Assert.DoesNotContain(kd, Values(d.SelectAll(), "kddiagnosa"))
-        Assert.DoesNotContain(kd2, Values(ri.SelectAll(), "kddiagnosa"))
     End Sub
 
     <Fact>

@@ -133,8 +133,9 @@ Public Class MastersTests
             Assert.True(r.Insert())
         Next
         Query("INSERT INTO usergroupruang (usergroupid, kdruang) VALUES (@p0, @p1)", ug, r1)
-        Query("INSERT INTO ri_reg (noreg, kdruang, keluar) VALUES (@p0, @p2, @p3), (@p1, @p2, @p4)",
-              NewKey("RI"), NewKey("RI"), r2, False, True)
+        For Each k In {False, True}
+            Assert.True(New RegistrasiRi() With {.Noreg = NewKey("RI"), .Kdruang = r2, .Keluar = k}.Insert())
+        Next
 
         Dim q As New ruang With {.KdGroupRuang = grp}
         Assert.Equal(2, q.SelectByGroupRuang().Rows.Count)

@@ -103,9 +103,9 @@ Public Class PatientsRecordFilesTests
     <Fact>
     Public Sub RunsTheInpatientCensusForADate()
         Dim room = NewKey("RU")
-        Query("INSERT INTO ri_reg (noreg, kdruang, tglmasuk, tglkeluar, batal) VALUES (@p0, @p2, '2001-02-01', NULL, false)," &
-              "(@p1, @p2, '2001-02-03 10:00', '2001-02-03 15:00', false), (@p3, @p2, '2001-02-03', NULL, true)",
-              NewKey("RI"), NewKey("RI"), room, NewKey("RI"))
+        Dim add = Sub(masuk As SqlDateTime, keluar As SqlDateTime, batal As Boolean) Assert.True(New RegistrasiRi() With {
+            .Noreg = NewKey("RI"), .Kdruang = room, .TglMasuk = masuk, .Tglkeluar = keluar, .Batal = batal}.Insert())
+        add(#2/1/2001#, Nothing, False) : add(#2/3/2001 10:00:00 AM#, #2/3/2001 3:00:00 PM#, False) : add(#2/3/2001#, Nothing, True)
         Assert.True(New Sensus().ProsesSensusRIFactofSensus(New Date(2001, 2, 3)))
         Dim r = Assert.Single(Query("SELECT awal, masuk, keluar, akhir, manual FROM ri_sensus WHERE tgl = '2001-02-03' AND kdruang = @p0", room).Rows)
         Assert.Equal({1, 1, 1, 1, True}, {r(0), r(1), r(2), r(3), r(4)})
@@ -114,19 +114,20 @@ Public Class PatientsRecordFilesTests
     <Fact>
     Public Sub HandsALabOrderToTheLisPerService()
         Dim norm = PatientsTests.NewPasien().NoRM.Value, test = NewKey("LT")
-        Query("INSERT INTO lb_test (kdtest, nmtest) VALUES (@p0, 'Hemoglobin')", test)
+        Assert.True(New ItemServiceLab With {.KdTest = test, .NmTest = "Hemoglobin"}.Insert())
         Dim lis As New InterfaceToLIS()
         Dim calls As New Dictionary(Of String, Func(Of DataTable)) From {
             {"rj_reg:", AddressOf lis.GetOutpatientLabTestDetail}, {"rd_reg:ugd", AddressOf lis.GetEmergencyLabTestDetail},
             {"ri_reg:ri", AddressOf lis.GetInpatientLabTestDetail}, {":pnj", AddressOf lis.GetAPSLabTestDetail}}
         For Each c In calls
             Dim reg = c.Key.Split(":"c)(0), sfx = c.Key.Split(":"c)(1), lab = NewKey("LB")
-            If reg = "" Then
-                Query("INSERT INTO lb_trnshdpnj (nolab, norm) VALUES (@p0, @p1)", lab, norm)
-            Else
-                Query("INSERT INTO " & reg & " (noreg, norm) VALUES (@p0, @p1);" &
-                      "INSERT INTO lb_trnshd" & sfx & " (nolab, noreg) VALUES (@p0, @p0)", lab, norm)
+            If reg = "ri_reg" Then
+                Assert.True(New RegistrasiRi() With {.Noreg = lab, .Norm = norm}.Insert())
+            ElseIf reg <> "" Then
+                Query("INSERT INTO " & reg & " (noreg, norm) VALUES (@p0, @p1)", lab, norm)
             End If
+            Query(If(reg = "", "INSERT INTO lb_trnshdpnj (nolab, norm) VALUES (@p0, @p1)",
+                  "INSERT INTO lb_trnshd" & sfx & " (nolab, noreg) VALUES (@p0, @p0)"), lab, norm)
             Query("INSERT INTO lb_trnsdt" & sfx & " (nolab, kdtest, qty) VALUES (@p0, @p1, 1)", lab, test)
             lis.TestNo = lab
             Dim r = Assert.Single(c.Value.Invoke().Rows)

@@ -118,10 +118,10 @@ Public Class PatientsTests
         Dim rj = NewKey("RJ"), diag = NewKey("D"), utama = New SetVar().GetValue("kdjnsdiagutama", "RS_")
         Query("INSERT INTO rj_reg (noreg, norm, tglregistrasi, jamreg, batal) VALUES (@p0, @p1, '2024-03-05', '08:00', false);" &
               "INSERT INTO rj_transhd (noreg, nobukti) VALUES (@p0, 'B1');" &
-              "INSERT INTO diagnosa (kddiagnosa, nmdiagnosa) VALUES (@p3, 'Diare');" &
-              "INSERT INTO rj_diagpasien (noreg, nobukti, kdjnsdiagnosa, kddiagnosa) VALUES (@p0, 'B1', @p4, @p3);" &
               "INSERT INTO rd_reg (noreg, norm, tgldatang, jamdatang, batal) VALUES (@p2, @p1, '2024-04-06', '21:15', false)",
-              rj, norm, NewKey("RD"), diag, utama)
+              rj, norm, NewKey("RD"))
+        Assert.True(New Diagnosa() With {.kddiagnosa = diag, .nmdiagnosa = "Diare"}.Insert())
+        Assert.True(New DiagnosaPasien() With {.Noreg = rj, .NoBukti = "B1", .Kdjnsdiagnosa = utama, .Kddiagnosa = diag}.Insert())
         Dim m As New RekamMedis()
         Dim t = m.GetRegistration(norm, "")
         Assert.Equal({"06 Apr 2024 21:15", "IGD", "PRIBADI"}, {t.Rows(0)("TglDatang"), t.Rows(0)("ServiceUnitName"), t.Rows(0)("NmPenjaminBayar")})
@@ -133,16 +133,18 @@ Public Class PatientsTests
 
     <Fact>
     Public Sub ShowsAVisitsPrescriptionsLabTestsAndTransactions()
-        Dim reg = NewKey("RJ"), rsp = NewKey("RS"), lab = NewKey("LB")
+        Dim reg = NewKey("RJ"), rsp = NewKey("RS"), lab = NewKey("LB"), ly = NewKey("LY"), dx = NewKey("D")
         Query("INSERT INTO fm_hdresep (noresep, noreg, tglresep, jamresep, posting) VALUES (@p1, @p0, '2024-03-05', '0830', true);" &
               "INSERT INTO fm_item (kdbarang, nmdesc1, kadar, kdsatuan) VALUES (@p3, 'Parasetamol', 500, 'mg');" &
               "INSERT INTO fm_dtresep (noresep, kdbarang, qtyresep, jenis, ikutobat) VALUES (@p1, @p3, 10, true, 1);" &
               "INSERT INTO md_dttrobatrj (noreg, kdbarang, qty) VALUES (@p0, @p3, 2);" &
               "INSERT INTO lb_trnshd (nolab, noreg, jamdaftar, issemua, validasi, posting) VALUES (@p2, @p0, '09:00', true, false, true);" &
               "INSERT INTO rj_transhd (noreg, nobukti) VALUES (@p0, 'B1');" &
-              "INSERT INTO rs_tarifpelayanan (kdlayan, nmlayan) VALUES (@p4, 'Konsultasi');" &
               "INSERT INTO rj_transdt (noreg, nobukti, kdlayan, qtylayan) VALUES (@p0, 'B1', @p4, 1), (@p0, 'B1', @p4, 2)",
-              reg, rsp, lab, NewKey("BR"), NewKey("LY"))
+              reg, rsp, lab, NewKey("BR"), ly)
+        Assert.True(New ItemService With {.kdlayan = ly, .nmlayan = "Konsultasi"}.Insert())
+        Assert.True(New Diagnosa() With {.kddiagnosa = dx, .nmdiagnosa = "Demam"}.Insert())
+        Assert.True(New DiagnosaPasien() With {.Noreg = reg, .NoBukti = "B1", .Kddiagnosa = dx}.Insert())
         Dim m As New RekamMedis()
         Assert.Equal("08:30", Assert.Single(m.GetPrescription(reg).Rows)("jamresep"))
         Assert.Equal(lab, Assert.Single(m.GetLaboratoryTest(reg).Rows)("nolab"))
@@ -150,9 +152,7 @@ Public Class PatientsTests
         Dim rx = Assert.Single(m.GetTransaction(reg, "04", rsp).Rows)
         Assert.Equal({"Parasetamol 500 mg", "R/"}, {rx("NmBarang"), rx("Jenis")})
         Assert.Equal("Parasetamol", Assert.Single(m.GetTransaction(reg, "02").Rows)("NmLayan"))
-        For Each kd In {"03", "05", "99"}
-            Assert.Empty(m.GetTransaction(reg, kd, lab).Rows)
-        Next
+        Assert.Equal("Demam", Assert.Single(m.GetTransaction(reg, "99").Rows)("nmdiagnosa"))
         Assert.ThrowsAny(Of Exception)(Function() m.GetTransaction(reg, "XX"))
     End Sub
 

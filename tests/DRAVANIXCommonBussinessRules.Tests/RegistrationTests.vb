@@ -15,13 +15,13 @@ Public Class RegistrationTests
     <Fact>
     Public Sub ReadsOneFieldOfARegistrationClinicAndStandardField()
         Dim noreg = NewKey("RG"), norm = NewKey("N"), poli = NewKey("P"), kd = NewKey("F")
-        Query("INSERT INTO pasien (norm, nama) VALUES (@p0, 'Siti')", norm)
+        PatientsTests.NewPasien(norm, "Siti")
         For Each t In {"rj_reg", "rd_reg", "md_reg"}
             Query("INSERT INTO " & t & " (noreg, norm) VALUES (@p0, @p1)", noreg, norm)
         Next
         Assert.True(New RegistrasiRi() With {.Noreg = noreg, .Norm = norm}.Insert())
         Assert.True(New Poliklinik_RS() With {.Kdpoli = poli, .Nmpoli = "Anak"}.Insert())
-        Query("INSERT INTO stdfielddt (kdfield, kduser, nmkduser) VALUES (@p0, '01', 'Tablet')", kd)
+        Assert.True(New FieldReport() With {.KdField = kd, .kdUser = "01", .nmkduser = "Tablet"}.Insert_dt())
         Dim r As New Registrasi()
         Assert.Equal(norm, First(r.Get_DynamicRJREG_MedicalRecord(noreg, "norm", 1)))
         Assert.Equal(norm, First(r.Get_DynamicRIREG_MedicalRecord(noreg, "norm", 1)))

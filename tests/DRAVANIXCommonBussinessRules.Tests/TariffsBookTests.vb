@@ -103,7 +103,7 @@ Public Class TariffsBookTests
     <Fact>
     Public Sub Price_TakesTheBookValidOnTheDay()
         Dim partner = NewKey("P"), scheme = NewKey("SC"), item = NewKey("SV"), drug = NewKey("DR")
-        Query("INSERT INTO instansi (kdinstansi, nminstansi, kdjntarif) VALUES (@p0, 'Asuransi', @p1)", partner, scheme)
+        Assert.True(New Instansi With {.Kdinstansi = partner, .Nminstansi = "Asuransi", .Kdjntarif = scheme}.Insert())
         Assert.True(New ItemService With {.kdlayan = item, .nmlayan = "Visite", .discmember = 10}.Insert())
         Dim older = Book(#1/1/2030#), newer = Book(#7/1/2030 8:00:00 AM#)
         Tariff(older, item, "K1", scheme, 1000) : Tariff(older, item, "K3", scheme, 600) : Tariff(newer, item, "K1", scheme, 2000)
