@@ -71,8 +71,8 @@ Partial Public Class BPJSIntegration
                 _strnokunjungan = New String(CType(rujukankelas("noKunjungan"), Char()))
 
 
-                _strKdKelas = New String(CType(rujukankelas("pelayanan")("kode"), Char()))
-                _strNmKelas = New String(CType(rujukankelas("pelayanan")("nama"), Char()))
+                _strkdlayan = New String(CType(rujukankelas("pelayanan")("kode"), Char()))
+                _strnmlayan = New String(CType(rujukankelas("pelayanan")("nama"), Char()))
 
                 '' cob
                 _strnmAsuransi = New String(CType(rujukankelas("peserta")("cob")("nmAsuransi"), Char()))

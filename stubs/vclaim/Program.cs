@@ -1,7 +1,7 @@
 // Stand-in for the national health-insurance web service (V-Claim REST) that BPJSIntegration calls; it is not
 // that service. An HttpListener on 127.0.0.1 (port from the first argument, 18080 by default) answers only the
 // endpoints the VB code calls, in the service's envelope {"metaData":{"code","message"},"response"}; a lookup of
-// something it does not hold answers code "201" with a null response. Every request must carry X-Cons-ID,
+// something it does not hold answers code "201" with a null response (the grouper save, HTTP 404). Every request must carry X-Cons-ID,
 // X-Timestamp and X-Signature = base64(HMAC-SHA256(secret, "consid&timestamp")); otherwise HTTP 401.
 // data.json beside it holds the consumer id and secret, the participants, their referrals and the reference lists.
 // SEPs, outgoing referrals, approval requests and grouper/transaction mappings are kept in memory.
@@ -23,7 +23,7 @@ void R(string m, string p, Func<string[], JsonNode, string, (string, string, Jso
 
 // Reference lists
 R("GET", "referensi/poli/*", (a, b, _) => Reply("poli", Pick("poli", x => (S(x, "kode") + " " + S(x, "nama")).Contains(a[0], StringComparison.OrdinalIgnoreCase))));
-R("GET", "referensi/dokter/pelayanan/*/tglPelayanan/*/Spesialis/*", (a, b, _) => Reply("list", Pick("dokter", x => true)));
+R("GET", "referensi/dokter/pelayanan/*/tglPelayanan/*/Spesialis/*", (a, b, _) => Reply("list", Pick("dokter", x => S(x, "pelayanan") == a[0] && S(x, "spesialis") == a[2])));
 R("GET", "referensi/propinsi", (a, b, _) => Reply("list", Pick("propinsi", x => true)));
 R("GET", "referensi/kabupaten/propinsi/*", (a, b, _) => Reply("list", Pick("kabupaten", x => S(x, "propinsi") == a[0])));
 R("GET", "referensi/kecamatan/kabupaten/*", (a, b, _) => Reply("list", Pick("kecamatan", x => S(x, "kabupaten") == a[0])));
@@ -108,7 +108,7 @@ R("POST", "gruper/grouper/save", (a, b, raw) =>
     var i = raw.IndexOf("<noMR>", StringComparison.OrdinalIgnoreCase);
     var noMR = i < 0 ? "" : raw[(i + 6)..].Split('<')[0].Trim();
     var sep = seps.Values.Where(s => noMR != "" && G(s, "noMr") == noMR).MaxBy(s => G(s, "tglSep"));
-    if (sep is null) return No("SEP untuk No. RM tidak ditemukan");
+    if (sep is null) return ("404", "SEP untuk No. RM tidak ditemukan", null); // HTTP 404: the code judges this reply by its status
     grouper.Add((noMR, sep["noSep"]));
     return Ok(sep["noSep"]);
 });
@@ -138,6 +138,7 @@ void Handle(HttpListenerContext c)
         if (!Signed(q)) (status, res) = (401, ("401", "Signature tidak valid", null));
         else if (hit.m == null) (status, res) = (404, ("404", "Endpoint tidak dikenal", null));
         else lock (seps) res = hit.f(hit.m, body.TrimStart().StartsWith('{') ? JsonNode.Parse(body) : null, body);
+        if (res.code == "404") status = 404;
     }
     catch (Exception e) { (status, res) = (500, ("500", e.Message.Replace('|', '/'), null)); }
     var bytes = Encoding.UTF8.GetBytes(new JsonObject { ["metaData"] = new JsonObject { ["code"] = res.code, ["message"] = res.msg }, ["response"] = res.r }.ToJsonString());

@@ -64,7 +64,7 @@ Public Class BpjsIntegrationTests
         Assert.StartsWith("1|", b.getRujukanByNoRujukan("0114U0020725P000101", "1"))
         Assert.Equal("INT", b.strKdPoli) : Assert.Equal("0114U002", b.kdPerujuk) : Assert.Equal("AKTIF", b.nmStatusPeserta)
         Assert.StartsWith("1|", b.GetPesertaVclaimByNoRujukan("0102R0030725B000103", 1))
-        Assert.Equal("JAN", b.strKdPoli) : Assert.Equal("RSUD KOTA", b.strNmRujukan)
+        Assert.Equal("JAN", b.strKdPoli) : Assert.Equal("RSUD KOTA", b.strNmRujukan) : Assert.Equal("2", b.kdLayan)
         Assert.StartsWith("1|", b.getRujukanByNoPeserta(Siti))
         Assert.Equal("0101P0010725P000102", b.strnoKunjungan)
         Assert.Equal("PENYAKIT DALAM", b.GetRujukanFaskes2(Budi, "1").Rows(0)("Spesialis"))
@@ -145,7 +145,7 @@ Public Class BpjsIntegrationTests
     Public Sub ReadsTheReferenceLists()
         Dim b As New BPJSIntegration()
         Assert.Equal("PENYAKIT DALAM", b.GetMaster("int", "poli").Rows(0)("Nama"))
-        Assert.Equal(3, b.GetMaster("", "dokter").Rows.Count)
+        Assert.Equal("31486", Assert.Single(b.GetMaster("", "dokter").Rows.Cast(Of DataRow))("Kode"))
         Assert.Equal("DKI JAKARTA", b.GetSuplesi("propinsi", "").Rows(0)("NamaPropinsi"))
         Assert.Equal(2, b.GetSuplesi("kabupaten", "31").Rows.Count)
         Assert.Equal("KEBAYORAN BARU", b.GetSuplesi("kecamatan", "0133").Rows(0)("NamaPropinsi"))
@@ -159,6 +159,8 @@ Public Class BpjsIntegrationTests
         Dim b = NewSep(Budi, NewKey("M"))
         Dim no = b.strNoSEP
         Assert.Equal("1|" & no & "|", b.SaveGrouper())
+        b.strNoRM = NewKey("M")
+        Assert.StartsWith("0|", b.SaveGrouper())
         b.strNoTrans = NewKey("T")
         Assert.Equal(no, b.SaveMappingTransaksi())
         b.strNoSEP = "0101R0010000V000000"

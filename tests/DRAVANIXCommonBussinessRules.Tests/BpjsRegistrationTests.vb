@@ -15,11 +15,11 @@ Public Class BpjsRegistrationTests
         Assert.True(r.Insert())
         Assert.True(r.IsSEPExist().Value)
         Assert.Equal(r.NoSEP.Value, r.SelectByNoKartu("RJ", DateTime.Today).Rows(0)("nosep"))
+        r.UpdatePrintCount("printer")
         r.NmPoliklinik = "JANTUNG" : r.usrUpdate = "test2"
         Assert.True(r.Update())
         r.TglPulang = DateTime.Today
         Assert.True(r.UpdateTglPulang())
-        r.UpdatePrintCount("printer")
         Dim row = r.SelectByNorm("RJ", DateTime.Today).Rows(0)
         Assert.Equal("JANTUNG", row("nmpoliklinik")) : Assert.Equal(DateTime.Today, row("tglpulang")) : Assert.Equal(1D, row("printcount"))
         Assert.Empty(r.SelectByNorm("RI", DateTime.Today).Rows.Cast(Of DataRow))

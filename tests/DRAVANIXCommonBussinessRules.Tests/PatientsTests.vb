@@ -115,17 +115,20 @@ Public Class PatientsTests
     <Fact>
     Public Sub ListsAPatientsVisits()
         Dim norm = NewPasien().NoRM.Value
-        Dim rj = NewKey("RJ"), diag = NewKey("D"), utama = New SetVar().GetValue("kdjnsdiagutama", "RS_")
+        Dim rj = NewKey("RJ"), diag = NewKey("D"), utama = New SetVar().GetValue("kdjnsdiagutama", "RS_"), dokter = NewKey("DR")
         Query("INSERT INTO rj_reg (noreg, norm, tglregistrasi, jamreg, batal) VALUES (@p0, @p1, '2024-03-05', '08:00', false);" &
               "INSERT INTO rj_transhd (noreg, nobukti) VALUES (@p0, 'B1');" &
-              "INSERT INTO rd_reg (noreg, norm, tgldatang, jamdatang, batal) VALUES (@p2, @p1, '2024-04-06', '21:15', false)",
-              rj, norm, NewKey("RD"))
+              "INSERT INTO rd_reg (noreg, norm, tgldatang, jamdatang, batal) VALUES (@p2, @p1, '2024-04-06', '21:15', false);" &
+              "INSERT INTO medis (kode, nama) VALUES (@p3, 'dr. Fajar');" &
+              "INSERT INTO lb_trnshdpnj (nolab, norm, tgltrans, jamtrans, kdpengirim, nopengirim, batal) VALUES (@p4, @p1, '2024-02-01', '07:00', @p5, @p3, false)",
+              rj, norm, NewKey("RD"), dokter, NewKey("LB"), New SetVar().GetValue("kdPDokPrak", "RS_"))
         Assert.True(New Diagnosa() With {.kddiagnosa = diag, .nmdiagnosa = "Diare"}.Insert())
         Assert.True(New DiagnosaPasien() With {.Noreg = rj, .NoBukti = "B1", .Kdjnsdiagnosa = utama, .Kddiagnosa = diag}.Insert())
         Dim m As New RekamMedis()
         Dim t = m.GetRegistration(norm, "")
         Assert.Equal({"06 Apr 2024 21:15", "IGD", "PRIBADI"}, {t.Rows(0)("TglDatang"), t.Rows(0)("ServiceUnitName"), t.Rows(0)("NmPenjaminBayar")})
         Assert.Equal({rj, diag, "Diare"}, {t.Rows(1)("Noreg"), t.Rows(1)("kddiagnosa"), t.Rows(1)("nmdiagnosa")})
+        Assert.Equal({"Laboratorium", "dr. Fajar"}, {t.Rows(2)("ServiceUnitName"), t.Rows(2)("NmDokter")})
         Assert.Equal(rj, Assert.Single(m.GetRegistration(norm, "x.Noreg = '" & rj & "' ").Rows)("Noreg"))
         Assert.Equal("RD", Assert.Single(m.GetRegistration2(norm, "RD").Rows)("unit"))
         Assert.Equal(2, m.GetHistoryRekamMedis(norm).Rows.Count)

@@ -57,11 +57,6 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
         [Fact]
         public void PatientDocsDao_IdentityKeyAndFileUrl()
         {
-            // fileurl reads the fixed setting RS_/docpath: insert or update it, never delete it
-            var set = new SetVarDao();
-            var path = new SettingParameter { App = "RS_", Kode = "docpath", Nama = "Document folder", Nilai = "/srv/docs/" };
-            if (set.Get("RS_", "docpath") == null) set.Insert(path); else set.Update(path);
-
             string doc = Key("D");
             var dao = new PatientDocsDao();
             dao.Insert(new PatientDocs { ID = 999999, appID = "RJ", noreg = "R1", nodokumen = doc, filename = "scan.pdf" });

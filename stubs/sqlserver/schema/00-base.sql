@@ -8,10 +8,11 @@ CREATE OPERATOR + (LEFTARG = text, RIGHTARG = text, FUNCTION = tsql_concat);
 CREATE FUNCTION tsql_convert_varchar(v timestamp, style integer = NULL) RETURNS text LANGUAGE sql IMMUTABLE AS
 $$ SELECT CASE style WHEN 112 THEN to_char(v, 'YYYYMMDD') WHEN 106 THEN to_char(v, 'DD Mon YYYY') ELSE to_char(v, 'Mon DD YYYY HH12:MIAM') END $$;
 
--- Settings per application (SettingParameter)
+-- Settings per application (SettingParameter); app and kode compare without regard to case, as on SQL Server
+CREATE COLLATION ci (provider = icu, locale = 'und-u-ks-level2', deterministic = false);
 CREATE TABLE setvar (
-    app varchar(50) NOT NULL,
-    kode varchar(50) NOT NULL,
+    app varchar(50) COLLATE ci NOT NULL,
+    kode varchar(50) COLLATE ci NOT NULL,
     nama varchar(100),
     nilai varchar(500),
     ket varchar(500),

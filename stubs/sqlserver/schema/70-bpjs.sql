@@ -73,8 +73,8 @@ RETURNS void LANGUAGE sql AS $$
     tglsep = $11, norujukan = $12, tglrujukan = $13, kdrujukan = $14, nmrujukan = $15, jnspelayanan = $16, jnspeserta = $17,
     kdklstanggungan = $18, nmklstanggungan = $19, kdpoliklinik = $20, nmpoliklinik = $21, kddiagnosa = $22, nmdiagnosa = $23,
     keluhan = $24, catatan = $25, usrupdate = $28, tglupdate = coalesce($29, now()), kdklsrawat = $31, nmklsrawat = $32,
-    tglpulang = $33, iscob = $34, iskasus = $35, ppktk = $36, tglcetakkartu = $37, tmt = $38, tat = $39, usrprint = $40,
-    tgllastprint = $41, printcount = $42, asalrujukan = $43, penjamin = $44, notlp = $45, iseksekutif = $46, tglkll = $47,
+    tglpulang = $33, iscob = $34, iskasus = $35, ppktk = $36, tglcetakkartu = $37, tmt = $38, tat = $39,
+    asalrujukan = $43, penjamin = $44, notlp = $45, iseksekutif = $46, tglkll = $47,
     ketkll = $48, propinsi = $49, kabupaten = $50, kecamatan = $51, suplesi = $52, nosuplesi = $53, iskatarak = $54,
     kddpjp = $55, nmdpjp = $56
   WHERE r.noreg = $1 AND r.asalpasien = $2 AND NOT r.isdeleted;
