@@ -251,14 +251,14 @@ class Session(TcpClient tcp, string pgcs)
         byte t = r.ReadByte();
         switch (t)
         {
-            case 0x26 or 0x68 or 0x6D or 0x6E or 0x6F or 0x24: // INTN BITN FLTN MONEYN DATETIMN GUID
+            case 0x26 or 0x68 or 0x6D or 0x6E or 0x6F: // INTN BITN FLTN MONEYN DATETIMN
             {
                 int max = r.ReadByte(), n = r.ReadByte();
                 var type = t switch
                 {
                     0x26 => max switch { 1 => typeof(byte), 2 => typeof(short), 4 => typeof(int), _ => typeof(long) },
                     0x68 => typeof(bool), 0x6D => max == 4 ? typeof(float) : typeof(double), 0x6E => typeof(decimal),
-                    0x6F => typeof(DateTime), _ => typeof(Guid),
+                    _ => typeof(DateTime),
                 };
                 if (n == 0) return (DBNull.Value, type);
                 return (t switch
@@ -267,9 +267,8 @@ class Session(TcpClient tcp, string pgcs)
                     0x68 => r.ReadByte() != 0,
                     0x6D => n == 4 ? r.ReadSingle() : r.ReadDouble(),
                     0x6E => n == 4 ? r.ReadInt32() / 10000m : (((long)r.ReadInt32() << 32) | r.ReadUInt32()) / 10000m,
-                    0x6F => n == 4 ? new DateTime(1900, 1, 1).AddDays(r.ReadUInt16()).AddMinutes(r.ReadUInt16())
-                                   : new DateTime(1900, 1, 1).AddDays(r.ReadInt32()).AddTicks(r.ReadUInt32() * 100000L / 3),
-                    _ => new Guid(r.ReadBytes(16)),
+                    _ => n == 4 ? new DateTime(1900, 1, 1).AddDays(r.ReadUInt16()).AddMinutes(r.ReadUInt16())
+                                : new DateTime(1900, 1, 1).AddDays(r.ReadInt32()).AddTicks(r.ReadUInt32() * 100000L / 3),
                 }, type);
             }
             case 0x6A or 0x6C: // DECIMALN NUMERICN
@@ -281,20 +280,10 @@ class Session(TcpClient tcp, string pgcs)
                 var bits = decimal.GetBits((decimal)new BigInteger(r.ReadBytes(n - 1), isUnsigned: true));
                 return (new decimal(bits[0], bits[1], bits[2], !positive, (byte)scale), typeof(decimal));
             }
-            case 0x28: return (r.ReadByte() == 0 ? DBNull.Value : Day(r), typeof(DateTime)); // DATEN
-            case 0x29 or 0x2A: // TIMEN DATETIME2N
-            {
-                int scale = r.ReadByte(), n = r.ReadByte();
-                var type = t == 0x29 ? typeof(TimeSpan) : typeof(DateTime);
-                if (n == 0) return (DBNull.Value, type);
-                var ticks = (long)Le(r, t == 0x29 ? n : n - 3) * (long)Math.Pow(10, 7 - scale);
-                return (t == 0x29 ? new TimeSpan(ticks) : Day(r).AddTicks(ticks), type);
-            }
-            case 0xA7 or 0xAF or 0xE7 or 0xEF or 0xA5 or 0xAD: // (N)VARCHAR (N)CHAR VARBINARY BINARY, (max) as PLP
+            case 0xA7 or 0xAF or 0xE7 or 0xEF: // (N)VARCHAR (N)CHAR, (max) as PLP
             {
                 int max = r.ReadUInt16();
-                bool bin = t is 0xA5 or 0xAD;
-                if (!bin) r.ReadBytes(5);
+                r.ReadBytes(5);
                 byte[] b = null;
                 if (max != 0xFFFF) { int len = r.ReadUInt16(); if (len != 0xFFFF) b = r.ReadBytes(len); }
                 else if (r.ReadUInt64() != ulong.MaxValue)
@@ -303,28 +292,19 @@ class Session(TcpClient tcp, string pgcs)
                     for (int len; (len = r.ReadInt32()) != 0;) ms.Write(r.ReadBytes(len));
                     b = ms.ToArray();
                 }
-                return (b == null ? DBNull.Value : bin ? b : (t is 0xE7 or 0xEF ? Encoding.Unicode : Ansi).GetString(b), bin ? typeof(byte[]) : typeof(string));
+                return (b == null ? DBNull.Value : (t is 0xE7 or 0xEF ? Encoding.Unicode : Ansi).GetString(b), typeof(string));
             }
-            case 0x23 or 0x63 or 0x22: // TEXT NTEXT IMAGE
+            case 0x23 or 0x63: // TEXT NTEXT
             {
                 r.ReadInt32();
-                if (t != 0x22) r.ReadBytes(5);
+                r.ReadBytes(5);
                 int len = r.ReadInt32();
                 var b = len == -1 ? null : r.ReadBytes(len);
-                return (b == null ? DBNull.Value : t == 0x22 ? b : (t == 0x63 ? Encoding.Unicode : Ansi).GetString(b), t == 0x22 ? typeof(byte[]) : typeof(string));
+                return (b == null ? DBNull.Value : (t == 0x63 ? Encoding.Unicode : Ansi).GetString(b), typeof(string));
             }
             default: throw new NotSupportedException($"parameter type 0x{t:X2} is not supported");
         }
     }
-
-    static ulong Le(BinaryReader r, int n)
-    {
-        ulong v = 0;
-        for (int i = 0; i < n; i++) v |= (ulong)r.ReadByte() << (8 * i);
-        return v;
-    }
-
-    static DateTime Day(BinaryReader r) => DateTime.MinValue.AddDays(Le(r, 3));
 
     // A value as PostgreSQL reads it from text, for an argument of unknown type
     static object Lit(object v) => v switch
@@ -332,8 +312,6 @@ class Session(TcpClient tcp, string pgcs)
         DBNull => v,
         bool b => b ? "1" : "0",
         DateTime d => d.ToString("yyyy-MM-dd HH:mm:ss.FFFFFFF", Inv),
-        TimeSpan t => t.ToString("c", Inv),
-        byte[] b => "\\x" + Convert.ToHexString(b),
         IFormattable f => f.ToString(null, Inv),
         _ => v.ToString(),
     };
@@ -383,7 +361,7 @@ class Session(TcpClient tcp, string pgcs)
         foreach (var p in ps)
             cmd.Parameters.Add(p.Value is string or DBNull
                 ? new NpgsqlParameter(p.Key, NpgsqlDbType.Unknown) { Value = p.Value }
-                : p.Value is TimeSpan ? new NpgsqlParameter(p.Key, NpgsqlDbType.Time) { Value = p.Value } : new NpgsqlParameter(p.Key, p.Value));
+                : new NpgsqlParameter(p.Key, p.Value));
         long changed;
         using (var rd = cmd.ExecuteReader())
         {

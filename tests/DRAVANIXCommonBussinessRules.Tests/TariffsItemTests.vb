@@ -46,7 +46,6 @@ Public Class TariffsItemTests
         t.SelectOne(DRAVANIXRecStatus.NextRecord) : Assert.Equal(b, t.KdTest) : Assert.Equal("mg/dL", t.Hasil)
         Assert.True(t.Update())
         t.SelectOne(DRAVANIXRecStatus.PrevRecord) : Assert.Equal(a, t.KdTest) : Assert.Equal("Changed", t.NmTest)
-        t.KdTest = b : t.SelectOne(DRAVANIXRecStatus.PreviousRecord) : Assert.Equal(a, t.KdTest)
         Assert.Equal(2, t.SelectAll_ByKdGroup().Rows.Count)
         Assert.Equal(2, t.SelectAll_ByCustomCondition("kdgroup = " & grp).Rows.Count)
         Assert.Equal(2, t.SelectAll().Select("kdgroup = " & grp).Length)

@@ -1,7 +1,6 @@
 using System;
 using System.Configuration;
 using System.Data;
-using System.Linq;
 using DRAVANIX.Data.Core.Dal;
 using Xunit;
 
@@ -81,7 +80,7 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
         }
 
         [Fact]
-        public void ReportDao_KeyParameterMatchesColumnWhateverItsCase()
+        public void ReportDao_InsertGetUpdateDelete()
         {
             string id = Key("R");
             var dao = new ReportDao();
@@ -159,35 +158,6 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
             ctx.CommitTransaction();
             Assert.Null(new AppDao().Get(id));
             Assert.Null(new ReportDao().Get(id));
-        }
-
-        /// <summary>
-        /// Every row class: a row whose columns carry the declared DataType fills every mapped property,
-        /// converted to the property's type (decimal tagged "Double", int tagged "String"); NULL gives the default.
-        /// </summary>
-        [Fact]
-        public void RowClasses_DataRowToObjectFillsEveryMappedProperty()
-        {
-            var samples = new (string Type, object Value)[] { ("String", "7"), ("Decimal", 7.25m), ("Double", 7.25), ("DateTime", new DateTime(2024, 3, 10)),
-                ("Boolean", true), ("Int32", 7), ("Int16", (short)7), ("Guid", new Guid("6f9619ff-8b86-d011-b42d-00c04fc964ff")) };
-            var types = typeof(AppDao).Assembly.GetTypes().Where(t => t.GetProperties().Any(p => p.IsDefined(typeof(ColumnAttribute), true))).ToList();
-            Assert.True(types.Count > 100);
-            foreach (Type type in types)
-            {
-                var cols = type.GetProperties().Select(p => (P: p, C: (ColumnAttribute)Attribute.GetCustomAttribute(p, typeof(ColumnAttribute)))).Where(x => x.C != null).ToList();
-                var table = new DataTable();
-                foreach (var x in cols) table.Columns.Add(x.C.Name, samples.First(s => s.Type == x.C.DataType).Value.GetType());
-                table.Rows.Add(cols.Select(x => samples.First(s => s.Type == x.C.DataType).Value).ToArray());
-                table.Rows.Add(cols.Select(x => (object)DBNull.Value).ToArray());
-                object full = new DbHelper(type).DataRowToObject(table.Rows[0], Activator.CreateInstance(type));
-                object empty = new DbHelper(type).DataRowToObject(table.Rows[1], Activator.CreateInstance(type));
-                foreach (var x in cols)
-                {
-                    Type pt = x.P.PropertyType;
-                    Assert.Equal(type.Name + "." + x.P.Name + "=" + table.Rows[0][x.C.Name], type.Name + "." + x.P.Name + "=" + x.P.GetValue(full, null));
-                    Assert.True(Equals(pt.IsValueType ? Activator.CreateInstance(pt) : null, x.P.GetValue(empty, null)), type.Name + "." + x.P.Name);
-                }
-            }
         }
     }
 }

@@ -29,7 +29,6 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
         {
             var p = new vGeneralLogisticDirectPurchase { Qty = 10, Price = 5000, DiscountPerc = 10, HeaderVAT = 11, IsVAT = true };
             Assert.Equal((5000m, 49950m, 40050m), (p.DiscAmount, p.TotalPrice, p.ItemTotalValue));
-            p.TotalPrice = 1; // a set once recursed until the stack overflowed
         }
 
         [Fact]

@@ -56,9 +56,9 @@ Public NotInheritable Class saveerror
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
-        cn.Close()
-        _cmd.Dispose()
-        _da.Dispose()
+            cn.Close()
+            _cmd.Dispose()
+            _da.Dispose()
         End Try
     End Function
 
@@ -84,9 +84,9 @@ Public NotInheritable Class saveerror
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
-        cn.Close()
-        _cmd.Dispose()
-        _da.Dispose()
+            cn.Close()
+            _cmd.Dispose()
+            _da.Dispose()
         End Try
     End Function
 

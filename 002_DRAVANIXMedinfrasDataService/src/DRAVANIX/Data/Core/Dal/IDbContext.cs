@@ -1,4 +1,3 @@
-using System;
 using System.Data;
 
 namespace DRAVANIX.Data.Core.Dal
@@ -8,7 +7,7 @@ namespace DRAVANIX.Data.Core.Dal
     /// each execution opens and closes the connection; BeginTransaction keeps it open until Commit or
     /// RollBack, so DAOs built on the same context (new XDao(ctx)) join the transaction.
     /// </summary>
-    public interface IDbContext : IDisposable
+    public interface IDbContext
     {
         string CommandText { get; set; }
         IDbTransaction Transaction { get; }
@@ -18,6 +17,5 @@ namespace DRAVANIX.Data.Core.Dal
         void BeginTransaction();
         void CommitTransaction();
         void RollBackTransaction();
-        void Close();
     }
 }

@@ -65,16 +65,11 @@ namespace DRAVANIX.Data.Core.Dal
             Close();
         }
 
-        public void Close()
+        private void Close()
         {
             if (_tx != null) _tx.Dispose();
             _cmd.Transaction = _tx = null;
             _cmd.Connection.Close();
-        }
-
-        public void Dispose()
-        {
-            Close();
         }
     }
 }
