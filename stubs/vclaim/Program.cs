@@ -1,8 +1,9 @@
 // Stand-in for the national health-insurance web service (V-Claim REST) that BPJSIntegration calls; it is not
 // that service. An HttpListener on 127.0.0.1 (port from the first argument, 18080 by default) answers only the
 // endpoints the VB code calls, in the service's envelope {"metaData":{"code","message"},"response"}; a lookup of
-// something it does not hold answers code "201" with a null response (the grouper save, HTTP 404). Every request must carry X-Cons-ID,
-// X-Timestamp and X-Signature = base64(HMAC-SHA256(secret, "consid&timestamp")); otherwise HTTP 401.
+// something it does not hold answers code "201" with a null response (the grouper save: HTTP 404). Every request
+// must carry X-Cons-ID, X-Timestamp and X-Signature = base64(HMAC-SHA256(secret, "consid&timestamp")); otherwise
+// HTTP 401.
 // data.json beside it holds the consumer id and secret, the participants, their referrals and the reference lists.
 // SEPs, outgoing referrals, approval requests and grouper/transaction mappings are kept in memory.
 using System.Net;
