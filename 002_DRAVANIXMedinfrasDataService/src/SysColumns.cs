@@ -72,7 +72,7 @@ namespace DRAVANIX.Medinfras.Data.Service
                     // single id.
                     case 40 : case 61 : return "DateTime";
                     case 62 : return "Double";
-                    case 60: case 108 : return "Decimal";
+                    case 60: case 106 : case 108 : return "Decimal";
                     case 52 : return "Int16";
                     case 127 : return "Int64";
                 }

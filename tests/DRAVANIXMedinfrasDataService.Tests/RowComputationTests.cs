@@ -102,7 +102,7 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
             Assert.Equal("05-Mar-2015", new vPharmacyGoodsRequest { GoodsRequestApprovalDate = new DateTime(2015, 3, 5) }.ApprovalDateForReport);
             Assert.Equal("", new vPharmacyGoodsRequest { GoodsRequestApprovalDate = new DateTime(1900, 1, 1) }.ApprovalDateForReport);
             Assert.Equal("10-Mar-2024", new vPatientConsultVisit { RegistrationDate = Reg }.RegistrationDateInString);
-            Assert.Equal(("Int32", "String"), (new SysColumns { UserTypeID = 56 }.Type, new SysColumns { UserTypeID = 167 }.Type));
+            Assert.Equal(("Int32", "Decimal", "String"), (new SysColumns { UserTypeID = 56 }.Type, new SysColumns { UserTypeID = 106 }.Type, new SysColumns { UserTypeID = 167 }.Type));
         }
     }
 }
