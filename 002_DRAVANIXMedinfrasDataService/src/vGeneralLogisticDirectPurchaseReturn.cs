@@ -164,18 +164,17 @@ namespace DRAVANIX.Medinfras.Data.Service
         }
 
         /// <summary>
-        /// Discount is applied a second time, now as a factor on ItemTotalValue with no division by
-        /// 100. Example: with Discount 0.1, 4 × 2,500 − 0.1 = 9,999.9. Subtracting 9,999.9 × 0.1 =
-        /// 999.99 then leaves 8,999.91.
+        /// Discount is subtracted once, as a plain amount, the same as in ItemTotalValue. Example:
+        /// with Discount 0.1, 4 × 2,500 − 0.1 = 9,999.9.
         /// </summary>
         public decimal Subtotal
         {
             get
             {
-                // A Discount of 1 or more makes the subtotal zero or negative, and nothing here
-                // clamps it.
-                decimal discount = (Convert.ToDecimal(Discount) * ItemTotalValue);
-                decimal subTotalHarga = ItemTotalValue - discount;
+                // A Discount at or above the gross amount makes the subtotal zero or negative, and
+                // nothing here clamps it.
+                decimal discount = Convert.ToDecimal(Discount);
+                decimal subTotalHarga = (Convert.ToDecimal(ReturnQty) * Price) - discount;
                 return subTotalHarga;
             }
         }

@@ -48,6 +48,7 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
             Assert.Equal(3001m, new vPharmacyConsignmentReceive { ReceiveQty = 3, Price = 1000.4m }.TotalPrice);
             Assert.Equal(9500m, new vPharmacyConsignmentOrder { OrderQty = 10, Price = 1000, DiscountPc = 5 }.TotalPrice);
             Assert.Equal(2900m, new vPharmacyPurchaseReturn { ReturnQty = 2, Price = 1500, Discount = 100 }.TotalPrice);
+            Assert.Equal(9500m, new vGeneralLogisticDirectPurchaseReturn { ReturnQty = 4, Price = 2500, Discount = 500 }.Subtotal);
         }
 
         [Fact]
