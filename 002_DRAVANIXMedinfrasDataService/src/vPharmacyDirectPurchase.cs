@@ -194,7 +194,7 @@ namespace DRAVANIX.Medinfras.Data.Service
                     vat = Convert.ToDecimal(HeaderVAT);
                 else
                     vat = 0;
-                result -= ((vat * result) / 100);
+                result += ((vat * result) / 100);
                 return result;
             }
         }

@@ -29,6 +29,7 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
         {
             var p = new vGeneralLogisticDirectPurchase { Qty = 10, Price = 5000, DiscountPerc = 10, HeaderVAT = 11, IsVAT = true };
             Assert.Equal((5000m, 49950m, 40050m), (p.DiscAmount, p.TotalPrice, p.ItemTotalValue));
+            Assert.Equal(49950m, new vPharmacyDirectPurchase { Qty = 10, Price = 5000, DiscountPerc = 10, HeaderVAT = 11, IsVAT = true }.ItemTotalValue);
         }
 
         [Fact]
