@@ -215,8 +215,8 @@ namespace DRAVANIX.Medinfras.Data.Service
 
         /// <summary>
         /// Not mapped, and recomputed on every read. It starts from the same discounted amount as
-        /// TotalPrice, but with IsVAT set it subtracts the HeaderVAT percentage. Example: 45,000 at
-        /// 11% becomes 40,050.
+        /// TotalPrice, and with IsVAT set it adds the HeaderVAT percentage, as TotalPrice does.
+        /// Example: 45,000 at 11% becomes 49,950.
         /// </summary>
         public decimal ItemTotalValue
         {
@@ -228,7 +228,7 @@ namespace DRAVANIX.Medinfras.Data.Service
                     HeaderVAT = Convert.ToDecimal(this.HeaderVAT);
                 else
                     HeaderVAT = 0;
-                result -= (HeaderVAT * result) / 100;
+                result += (HeaderVAT * result) / 100;
                 return result;
             }
         }

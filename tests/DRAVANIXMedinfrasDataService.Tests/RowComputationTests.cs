@@ -28,7 +28,7 @@ namespace DRAVANIX.Medinfras.Data.Service.Tests
         public void DirectPurchaseLineWithDiscountAndVat()
         {
             var p = new vGeneralLogisticDirectPurchase { Qty = 10, Price = 5000, DiscountPerc = 10, HeaderVAT = 11, IsVAT = true };
-            Assert.Equal((5000m, 49950m, 40050m), (p.DiscAmount, p.TotalPrice, p.ItemTotalValue));
+            Assert.Equal((5000m, 49950m, 49950m), (p.DiscAmount, p.TotalPrice, p.ItemTotalValue));
             Assert.Equal(49950m, new vPharmacyDirectPurchase { Qty = 10, Price = 5000, DiscountPerc = 10, HeaderVAT = 11, IsVAT = true }.ItemTotalValue);
         }
 
