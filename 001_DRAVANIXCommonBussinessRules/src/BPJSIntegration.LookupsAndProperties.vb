@@ -109,7 +109,7 @@ Partial Public Class BPJSIntegration
             Dim des = ser.Deserialize(Of Dictionary(Of String, Object))(jsondata)
             Dim metaINFO As Dictionary(Of String, Object) = des("metaData")
             Message = New String(metaINFO("message"))
-            Dim LISTINFO As String = des("response")
+            Dim responseField As String = des("response")
             Message = New String(metaINFO("message"))
             responseValue = New String(des("response"))
             Return responseValue
@@ -176,7 +176,7 @@ Partial Public Class BPJSIntegration
     ''' </summary>
     Public Function DeleteRujukanSEP_VClaim() As String
         Dim strError As String = String.Empty
-        Dim strResult As String = String.Empty
+        Dim strCode As String = String.Empty
         Dim strValue As String = String.Empty
         Dim response As HttpWebResponse = Nothing
         Try
@@ -241,15 +241,15 @@ Partial Public Class BPJSIntegration
             ' KeyNotFoundException here.
             Dim metaINFO As Dictionary(Of String, Object) = des("metaData")
             strError = New String(metaINFO("message"))
-            strResult = New String(metaINFO("code"))
-            Dim LISTINFO As String = des("response")
-            If LISTINFO IsNot Nothing Then
+            strCode = New String(metaINFO("code"))
+            Dim responseValue As String = des("response")
+            If responseValue IsNot Nothing Then
 
                 ' From here on _strNoRujukan no longer holds the number that was sent but
                 ' whatever the service put in "response", so read strNoRujukan before calling
                 ' this method if the original number is still needed.
                 _strNoRujukan = des("response").ToString
-                If statusCode <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     '-- error
                     _strNoRujukan = String.Empty
                     _strNoRujukan = New String(des("response"))
@@ -298,7 +298,7 @@ Partial Public Class BPJSIntegration
         Dim callresponse As HttpWebResponse = Nothing
         Dim dt As DataTable
         Dim strError As String = String.Empty
-        Dim strResult As String = String.Empty
+        Dim strCode As String = String.Empty
         ' Both values are trimmed and joined into the path as
         ' /referensi/faskes/{first}/{second}; a "/" inside either would add an extra path
         ' segment.
@@ -327,15 +327,15 @@ Partial Public Class BPJSIntegration
             Dim ser As New JavaScriptSerializer()
             Dim des = ser.Deserialize(Of Dictionary(Of String, Object))(jsondata)
             Dim metaINFO As Dictionary(Of String, Object) = des("metaData")
-            strResult = New String(metaINFO("code"))
+            strCode = New String(metaINFO("code"))
             strError = New String(metaINFO("message"))
-            Dim LISTINFO As Dictionary(Of String, Object) = des("response")
-            If LISTINFO IsNot Nothing Then
-                Dim mapFaskes As List(Of SEPFaskes) = New List(Of SEPFaskes)
+            Dim dictResponse As Dictionary(Of String, Object) = des("response")
+            If dictResponse IsNot Nothing Then
+                Dim listFaskes As List(Of SEPFaskes) = New List(Of SEPFaskes)
                 ' "response" must be an object holding a "faskes" array of objects; any other
                 ' shape makes this cast or the conversion to dictionaries fail with an
                 ' exception that the WebException Catch does not take.
-                Dim faskes As List(Of Dictionary(Of String, Object)) = (From m As Dictionary(Of String, Object) In CType(LISTINFO("faskes"), IEnumerable) Select m).ToList()
+                Dim faskes As List(Of Dictionary(Of String, Object)) = (From m As Dictionary(Of String, Object) In CType(dictResponse("faskes"), IEnumerable) Select m).ToList()
 
                 For Each temp As Dictionary(Of String, Object) In faskes
                     Dim rowFaskes As SEPFaskes = New SEPFaskes
@@ -344,9 +344,9 @@ Partial Public Class BPJSIntegration
                     rowFaskes.KodeFaskes = temp("kode")
                     rowFaskes.NamaFaskes = temp("nama")
 
-                    mapFaskes.Add(rowFaskes)
+                    listFaskes.Add(rowFaskes)
                 Next
-                dt = ToDataTable(mapFaskes)
+                dt = ToDataTable(listFaskes)
             Else
                 strError = String.Format(strError)
                 responseValue = String.Format("{0}|{1}|{2}", "0", responseValue, strError)
@@ -374,7 +374,7 @@ Partial Public Class BPJSIntegration
         Dim callresponse As HttpWebResponse = Nothing
         Dim dt As DataTable
         Dim strError As String = String.Empty
-        Dim strResult As String = String.Empty
+        Dim strCode As String = String.Empty
         ' The filter is trimmed and used as the last path segment, so a "/" inside it would
         ' change the path that is requested.
         Dim request As HttpWebRequest = WebRequest.Create(url + "/referensi/diagnosa/" + filter.Trim)
@@ -397,23 +397,23 @@ Partial Public Class BPJSIntegration
             Dim ser As New JavaScriptSerializer()
             Dim des = ser.Deserialize(Of Dictionary(Of String, Object))(jsondata)
             Dim metaINFO As Dictionary(Of String, Object) = des("metaData")
-            strResult = New String(metaINFO("code"))
+            strCode = New String(metaINFO("code"))
             strError = New String(metaINFO("message"))
-            Dim LISTINFO As Dictionary(Of String, Object) = des("response")
-            If LISTINFO IsNot Nothing Then
-                Dim mapDiagnosa As List(Of SEPDiagnosa) = New List(Of SEPDiagnosa)
+            Dim dictResponse As Dictionary(Of String, Object) = des("response")
+            If dictResponse IsNot Nothing Then
+                Dim listDiagnosa As List(Of SEPDiagnosa) = New List(Of SEPDiagnosa)
                 ' "response" must hold a "diagnosa" array of objects, each with "kode" and
                 ' "nama"; otherwise the cast or key lookup throws past the WebException Catch.
-                Dim diag As List(Of Dictionary(Of String, Object)) = (From m As Dictionary(Of String, Object) In CType(LISTINFO("diagnosa"), IEnumerable) Select m).ToList()
+                Dim diag As List(Of Dictionary(Of String, Object)) = (From m As Dictionary(Of String, Object) In CType(dictResponse("diagnosa"), IEnumerable) Select m).ToList()
 
                 For Each temp As Dictionary(Of String, Object) In diag
                     Dim rowDiag As SEPDiagnosa = New SEPDiagnosa
                     rowDiag.KodeDiagnosa = temp("kode")
                     rowDiag.NamaDiagnosa = temp("nama")
 
-                    mapDiagnosa.Add(rowDiag)
+                    listDiagnosa.Add(rowDiag)
                 Next
-                dt = ToDataTable(mapDiagnosa)
+                dt = ToDataTable(listDiagnosa)
             Else
                 strError = String.Format(strError)
                 responseValue = String.Format("{0}|{1}|{2}", "0", responseValue, strError)

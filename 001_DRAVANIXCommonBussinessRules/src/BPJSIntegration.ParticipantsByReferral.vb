@@ -59,67 +59,67 @@ Partial Public Class BPJSIntegration
 
                 Dim response = DirectCast(dict("response"), Dictionary(Of String, Object))
 
-                Dim rujukankelas = DirectCast(response("rujukan"), Dictionary(Of String, Object))
-                If IsNothing(rujukankelas) Then
+                Dim rujukan = DirectCast(response("rujukan"), Dictionary(Of String, Object))
+                If IsNothing(rujukan) Then
                     Throw New Exception(message)
                 End If
 
                 'diagnosa
-                _strKdDiagAwal = New String(CType(rujukankelas("diagnosa")("kode"), Char()))
-                _strNmDiagAwal = New String(CType(rujukankelas("diagnosa")("nama"), Char()))
-                _strkeluhan = New String(CType(rujukankelas("keluhan"), Char()))
-                _strnokunjungan = New String(CType(rujukankelas("noKunjungan"), Char()))
+                _strKdDiagAwal = New String(CType(rujukan("diagnosa")("kode"), Char()))
+                _strNmDiagAwal = New String(CType(rujukan("diagnosa")("nama"), Char()))
+                _strkeluhan = New String(CType(rujukan("keluhan"), Char()))
+                _strnokunjungan = New String(CType(rujukan("noKunjungan"), Char()))
 
 
-                _strkdlayan = New String(CType(rujukankelas("pelayanan")("kode"), Char()))
-                _strnmlayan = New String(CType(rujukankelas("pelayanan")("nama"), Char()))
+                _strkdlayan = New String(CType(rujukan("pelayanan")("kode"), Char()))
+                _strnmlayan = New String(CType(rujukan("pelayanan")("nama"), Char()))
 
                 '' cob
-                _strnmAsuransi = New String(CType(rujukankelas("peserta")("cob")("nmAsuransi"), Char()))
-                _strnoAsuransi = New String(CType(rujukankelas("peserta")("cob")("noAsuransi"), Char()))
-                _strTATCob = New String(CType(rujukankelas("peserta")("cob")("tglTAT"), Char()))
-                _strTMTCob = New String(CType(rujukankelas("peserta")("cob")("tglTMT"), Char()))
+                _strnmAsuransi = New String(CType(rujukan("peserta")("cob")("nmAsuransi"), Char()))
+                _strnoAsuransi = New String(CType(rujukan("peserta")("cob")("noAsuransi"), Char()))
+                _strTATCob = New String(CType(rujukan("peserta")("cob")("tglTAT"), Char()))
+                _strTMTCob = New String(CType(rujukan("peserta")("cob")("tglTMT"), Char()))
 
-                _strNmKelas = New String(CType(rujukankelas("peserta")("hakKelas")("keterangan"), Char()))
-                _strKdKelas = New String(CType(rujukankelas("peserta")("hakKelas")("kode"), Char()))
+                _strNmKelas = New String(CType(rujukan("peserta")("hakKelas")("keterangan"), Char()))
+                _strKdKelas = New String(CType(rujukan("peserta")("hakKelas")("kode"), Char()))
 
                 '' informasi
-                _strdinsos = New String(CType(rujukankelas("peserta")("informasi")("dinsos"), Char()))
-                _strnoSKTM = New String(CType(rujukankelas("peserta")("informasi")("noSKTM"), Char()))
-                _strprolanisPRB = New String(CType(rujukankelas("peserta")("informasi")("prolanisPRB"), Char()))
+                _strdinsos = New String(CType(rujukan("peserta")("informasi")("dinsos"), Char()))
+                _strnoSKTM = New String(CType(rujukan("peserta")("informasi")("noSKTM"), Char()))
+                _strprolanisPRB = New String(CType(rujukan("peserta")("informasi")("prolanisPRB"), Char()))
 
-                _strNmJnsPeserta = New String(CType(rujukankelas("peserta")("jenisPeserta")("keterangan"), Char()))
-                _strKdJnsPeserta = New String(CType(rujukankelas("peserta")("jenisPeserta")("kode"), Char()))
-                _strNoRM = New String(CType(rujukankelas("peserta")("mr")("noMR"), Char()))
-                _strnoTlp = New String(CType(rujukankelas("peserta")("mr")("noTelepon"), Char()))
-
-
-                _strNama = New String(CType(rujukankelas("peserta")("nama"), Char()))
-                _strNIK = New String(CType(rujukankelas("peserta")("nik"), Char()))
-                _strNoKartu = New String(CType(rujukankelas("peserta")("noKartu"), Char()))
-                _strPISAT = New String(CType(rujukankelas("peserta")("pisa"), Char()))
-
-                _strKdRujukan = New String(CType(rujukankelas("peserta")("provUmum")("kdProvider"), Char()))
-                _strNmRujukan = New String(CType(rujukankelas("peserta")("provUmum")("nmProvider"), Char()))
-
-                _strSex = New String(CType(rujukankelas("peserta")("sex"), Char()))
-                _strStatusPesertaKeterangan = New String(CType(rujukankelas("peserta")("statusPeserta")("keterangan"), Char()))
-                _strStatusPesertaKode = New String(CType(rujukankelas("peserta")("statusPeserta")("kode"), Char()))
-                _strTglKartu = New String(CType(rujukankelas("peserta")("tglCetakKartu"), Char()))
-                _strTglLahir = New String(CType(rujukankelas("peserta")("tglLahir"), Char()))
-                _strTAT = New String(CType(rujukankelas("peserta")("tglTAT"), Char()))
-                _strTMT = New String(CType(rujukankelas("peserta")("tglTMT"), Char()))
+                _strNmJnsPeserta = New String(CType(rujukan("peserta")("jenisPeserta")("keterangan"), Char()))
+                _strKdJnsPeserta = New String(CType(rujukan("peserta")("jenisPeserta")("kode"), Char()))
+                _strNoRM = New String(CType(rujukan("peserta")("mr")("noMR"), Char()))
+                _strnoTlp = New String(CType(rujukan("peserta")("mr")("noTelepon"), Char()))
 
 
-                _strUmurPelayanan = New String(CType(rujukankelas("peserta")("umur")("umurSaatPelayanan"), Char()))
-                _strUmurNow = New String(CType(rujukankelas("peserta")("umur")("umurSekarang"), Char()))
+                _strNama = New String(CType(rujukan("peserta")("nama"), Char()))
+                _strNIK = New String(CType(rujukan("peserta")("nik"), Char()))
+                _strNoKartu = New String(CType(rujukan("peserta")("noKartu"), Char()))
+                _strPISAT = New String(CType(rujukan("peserta")("pisa"), Char()))
 
-                _strKdPoliTujuan = New String(CType(rujukankelas("poliRujukan")("kode"), Char()))
-                _strNmPoliTujuan = New String(CType(rujukankelas("poliRujukan")("nama"), Char()))
+                _strKdRujukan = New String(CType(rujukan("peserta")("provUmum")("kdProvider"), Char()))
+                _strNmRujukan = New String(CType(rujukan("peserta")("provUmum")("nmProvider"), Char()))
 
-                _strKdRujukan = New String(CType(rujukankelas("provPerujuk")("kode"), Char()))
-                _strNmRujukan = New String(CType(rujukankelas("provPerujuk")("nama"), Char()))
-                _strTglRujukan = New String(CType(rujukankelas("tglKunjungan"), Char()))
+                _strSex = New String(CType(rujukan("peserta")("sex"), Char()))
+                _strStatusPesertaKeterangan = New String(CType(rujukan("peserta")("statusPeserta")("keterangan"), Char()))
+                _strStatusPesertaKode = New String(CType(rujukan("peserta")("statusPeserta")("kode"), Char()))
+                _strTglKartu = New String(CType(rujukan("peserta")("tglCetakKartu"), Char()))
+                _strTglLahir = New String(CType(rujukan("peserta")("tglLahir"), Char()))
+                _strTAT = New String(CType(rujukan("peserta")("tglTAT"), Char()))
+                _strTMT = New String(CType(rujukan("peserta")("tglTMT"), Char()))
+
+
+                _strUmurPelayanan = New String(CType(rujukan("peserta")("umur")("umurSaatPelayanan"), Char()))
+                _strUmurNow = New String(CType(rujukan("peserta")("umur")("umurSekarang"), Char()))
+
+                _strKdPoliTujuan = New String(CType(rujukan("poliRujukan")("kode"), Char()))
+                _strNmPoliTujuan = New String(CType(rujukan("poliRujukan")("nama"), Char()))
+
+                _strKdRujukan = New String(CType(rujukan("provPerujuk")("kode"), Char()))
+                _strNmRujukan = New String(CType(rujukan("provPerujuk")("nama"), Char()))
+                _strTglRujukan = New String(CType(rujukan("tglKunjungan"), Char()))
 
 
                 responseData = String.Format("{0}|{1}|{2}", "1", responseData, String.Empty)

@@ -39,7 +39,6 @@ Partial Public Class BPJSIntegration
             Using srReader As New StreamReader(hwrResponse.GetResponseStream, enc)
                 strBody = srReader.ReadToEnd
             End Using
-            Dim strResp = CInt(hwrResponse.StatusCode)
 
             'Get JSON Response
             Dim strResult As String = strBody
@@ -54,51 +53,51 @@ Partial Public Class BPJSIntegration
             'Get Response
             Dim dataResponse As Dictionary(Of String, Object) = dataResult("response")
 
-            Dim dataProxy As Dictionary(Of String, Object) = dataResponse("rujukan")
-            If IsNothing(dataProxy) Then
+            Dim dataRujukan As Dictionary(Of String, Object) = dataResponse("rujukan")
+            If IsNothing(dataRujukan) Then
                 Throw New Exception(strResponseMessage)
             End If
-            _strKdDiagAwal = New String(dataProxy("diagnosa")("kode"))
-            _strNmDiagAwal = New String(dataProxy("diagnosa")("nama"))
-            _strkeluhan = New String(dataProxy("keluhan"))
-            _strnokunjungan = New String(dataProxy("noKunjungan"))
-            _strkdlayan = New String(dataProxy("pelayanan")("kode"))
-            _strnmlayan = New String(dataProxy("pelayanan")("nama"))
-            _strnmAsuransi = New String(dataProxy("peserta")("cob")("nmAsuransi"))
-            _strnoAsuransi = New String(dataProxy("peserta")("cob")("noAsuransi"))
-            _strTATCob = New String(dataProxy("peserta")("cob")("tglTAT"))
-            _strTMTCob = New String(dataProxy("peserta")("cob")("tglTMT"))
-            _strNmKelas = New String(dataProxy("peserta")("hakKelas")("keterangan"))
-            _strKdKelas = New String(dataProxy("peserta")("hakKelas")("kode"))
-            _strdinsos = New String(dataProxy("peserta")("informasi")("dinsos"))
-            _strnoSKTM = New String(dataProxy("peserta")("informasi")("noSKTM"))
-            _strprolanisPRB = New String(dataProxy("peserta")("informasi")("prolanisPRB"))
-            _strNmJnsPeserta = New String(dataProxy("peserta")("jenisPeserta")("keterangan"))
-            _strKdJnsPeserta = New String(dataProxy("peserta")("jenisPeserta")("kode"))
-            _strnoTlp = New String(dataProxy("peserta")("mr")("noTelepon"))
-            _strNama = New String(dataProxy("peserta")("nama"))
-            _strNIK = New String(dataProxy("peserta")("nik"))
-            _strNoKartu = New String(dataProxy("peserta")("noKartu"))
-            _strPISAT = New String(dataProxy("peserta")("pisa"))
-            _strKdRujukan = New String(dataProxy("peserta")("provUmum")("kdProvider"))
-            _strNmRujukan = New String(dataProxy("peserta")("provUmum")("nmProvider"))
-            _strSex = New String(dataProxy("peserta")("sex"))
-            _strStatusPesertaKeterangan = New String(dataProxy("peserta")("statusPeserta")("keterangan"))
-            _strStatusPesertaKode = New String(dataProxy("peserta")("statusPeserta")("kode"))
-            _strTglKartu = New String(dataProxy("peserta")("tglCetakKartu"))
+            _strKdDiagAwal = New String(dataRujukan("diagnosa")("kode"))
+            _strNmDiagAwal = New String(dataRujukan("diagnosa")("nama"))
+            _strkeluhan = New String(dataRujukan("keluhan"))
+            _strnokunjungan = New String(dataRujukan("noKunjungan"))
+            _strkdlayan = New String(dataRujukan("pelayanan")("kode"))
+            _strnmlayan = New String(dataRujukan("pelayanan")("nama"))
+            _strnmAsuransi = New String(dataRujukan("peserta")("cob")("nmAsuransi"))
+            _strnoAsuransi = New String(dataRujukan("peserta")("cob")("noAsuransi"))
+            _strTATCob = New String(dataRujukan("peserta")("cob")("tglTAT"))
+            _strTMTCob = New String(dataRujukan("peserta")("cob")("tglTMT"))
+            _strNmKelas = New String(dataRujukan("peserta")("hakKelas")("keterangan"))
+            _strKdKelas = New String(dataRujukan("peserta")("hakKelas")("kode"))
+            _strdinsos = New String(dataRujukan("peserta")("informasi")("dinsos"))
+            _strnoSKTM = New String(dataRujukan("peserta")("informasi")("noSKTM"))
+            _strprolanisPRB = New String(dataRujukan("peserta")("informasi")("prolanisPRB"))
+            _strNmJnsPeserta = New String(dataRujukan("peserta")("jenisPeserta")("keterangan"))
+            _strKdJnsPeserta = New String(dataRujukan("peserta")("jenisPeserta")("kode"))
+            _strnoTlp = New String(dataRujukan("peserta")("mr")("noTelepon"))
+            _strNama = New String(dataRujukan("peserta")("nama"))
+            _strNIK = New String(dataRujukan("peserta")("nik"))
+            _strNoKartu = New String(dataRujukan("peserta")("noKartu"))
+            _strPISAT = New String(dataRujukan("peserta")("pisa"))
+            _strKdRujukan = New String(dataRujukan("peserta")("provUmum")("kdProvider"))
+            _strNmRujukan = New String(dataRujukan("peserta")("provUmum")("nmProvider"))
+            _strSex = New String(dataRujukan("peserta")("sex"))
+            _strStatusPesertaKeterangan = New String(dataRujukan("peserta")("statusPeserta")("keterangan"))
+            _strStatusPesertaKode = New String(dataRujukan("peserta")("statusPeserta")("kode"))
+            _strTglKartu = New String(dataRujukan("peserta")("tglCetakKartu"))
             If _strTglKartu = "" Then
                 _strTglKartu = DateTime.Now
             End If
-            _strTglLahir = New String(dataProxy("peserta")("tglLahir"))
-            _strTAT = New String(dataProxy("peserta")("tglTAT"))
-            _strTMT = New String(dataProxy("peserta")("tglTMT"))
-            _strUmurPelayanan = New String(dataProxy("peserta")("umur")("umurSaatPelayanan"))
-            _strUmurNow = New String(dataProxy("peserta")("umur")("umurSekarang"))
-            _strKdPoliTujuan = New String(dataProxy("poliRujukan")("kode"))
-            _strNmPoliTujuan = New String(dataProxy("poliRujukan")("nama"))
-            _strkdperujuk = New String(dataProxy("provPerujuk")("kode"))
-            _strnmperujuk = New String(dataProxy("provPerujuk")("nama"))
-            _strTglRujukan = New String(dataProxy("tglKunjungan"))
+            _strTglLahir = New String(dataRujukan("peserta")("tglLahir"))
+            _strTAT = New String(dataRujukan("peserta")("tglTAT"))
+            _strTMT = New String(dataRujukan("peserta")("tglTMT"))
+            _strUmurPelayanan = New String(dataRujukan("peserta")("umur")("umurSaatPelayanan"))
+            _strUmurNow = New String(dataRujukan("peserta")("umur")("umurSekarang"))
+            _strKdPoliTujuan = New String(dataRujukan("poliRujukan")("kode"))
+            _strNmPoliTujuan = New String(dataRujukan("poliRujukan")("nama"))
+            _strkdperujuk = New String(dataRujukan("provPerujuk")("kode"))
+            _strnmperujuk = New String(dataRujukan("provPerujuk")("nama"))
+            _strTglRujukan = New String(dataRujukan("tglKunjungan"))
             strBody = String.Format("{0}|{1}|{2}", "1", strBody, strResponseMessage)
 
             hwrResponse.Close()
@@ -139,7 +138,6 @@ Partial Public Class BPJSIntegration
             Using srReader As New StreamReader(hwrResponse.GetResponseStream, enc)
                 strBody = srReader.ReadToEnd
             End Using
-            Dim strResp = CInt(hwrResponse.StatusCode)
 
             'Get JSON Response
             Dim strResult As String = strBody
@@ -155,11 +153,11 @@ Partial Public Class BPJSIntegration
             'Get Response
             If strResponseStatus = "200" Then
                 Dim dataResponse As Dictionary(Of String, Object) = dataResult("response")
-                Dim dataProxy As Dictionary(Of String, Object) = dataResponse("rujukan")
-                If IsNothing(dataProxy) Then
+                Dim dataRujukan As Dictionary(Of String, Object) = dataResponse("rujukan")
+                If IsNothing(dataRujukan) Then
                     Throw New Exception(strResponseMessage)
                 End If
-                _strnokunjungan = New String(dataProxy("noKunjungan"))
+                _strnokunjungan = New String(dataRujukan("noKunjungan"))
                 strBody = String.Format("{0}|{1}|{2}", "1", strBody, strResponseMessage)
             Else
                 strBody = String.Format("{0}|{1}|{2}", "0", strBody, strResponseMessage)
@@ -208,7 +206,6 @@ Partial Public Class BPJSIntegration
             Using srReader As New StreamReader(hwrResponse.GetResponseStream, enc)
                 strBody = srReader.ReadToEnd
             End Using
-            Dim strResp = CInt(hwrResponse.StatusCode)
 
             'Get JSON Response
             Dim strResult As String = strBody
@@ -223,8 +220,8 @@ Partial Public Class BPJSIntegration
             If strResponseStatus = "200" Then
                 'Get Response
                 Dim dataResponse As Dictionary(Of String, Object) = dataResult("response")
-                Dim dataProxy As Dictionary(Of String, Object) = dataResponse("peserta")
-                If IsNothing(dataProxy) Then
+                Dim dataPeserta As Dictionary(Of String, Object) = dataResponse("peserta")
+                If IsNothing(dataPeserta) Then
                     Throw New Exception(strResponseMessage)
                 End If
                 _strCatatan = New String(dataResponse("catatan"))
@@ -233,14 +230,14 @@ Partial Public Class BPJSIntegration
                 _strKdJnsPeserta = New String(dataResponse("kelasRawat"))
                 _strNoSEP = New String(dataResponse("noSep"))
                 _strpenjamin = New String(dataResponse("penjamin"))
-                _strasuransi = New String(dataProxy("asuransi"))
-                _strKdKelas = New String(dataProxy("hakKelas"))
-                _strNmJnsPeserta = New String(dataProxy("jnsPeserta"))
-                _strSex = New String(dataProxy("kelamin"))
-                _strNama = New String(dataProxy("nama"))
-                _strNoKartu = New String(dataProxy("noKartu"))
-                _strNoRM = New String(dataProxy("noMr"))
-                _strTglLahir = New String(dataProxy("tglLahir"))
+                _strasuransi = New String(dataPeserta("asuransi"))
+                _strKdKelas = New String(dataPeserta("hakKelas"))
+                _strNmJnsPeserta = New String(dataPeserta("jnsPeserta"))
+                _strSex = New String(dataPeserta("kelamin"))
+                _strNama = New String(dataPeserta("nama"))
+                _strNoKartu = New String(dataPeserta("noKartu"))
+                _strNoRM = New String(dataPeserta("noMr"))
+                _strTglLahir = New String(dataPeserta("tglLahir"))
                 _strNmPoliTujuan = New String(dataResponse("poli"))
                 _streksekutif = New String(dataResponse("poliEksekutif"))
                 _strTglSep = New String(dataResponse("tglSep"))

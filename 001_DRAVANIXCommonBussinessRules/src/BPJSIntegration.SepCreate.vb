@@ -117,62 +117,62 @@ Partial Public Class BPJSIntegration
             SetRequestHeader(request)
 
             ''create input json
-            Dim bufer As New StringBuilder()
+            Dim requestBody As New StringBuilder()
 
-            bufer.Append("{")
-            bufer.Append("""request"":")
-            bufer.Append("{")
-            bufer.Append("""t_sep"":")
-            bufer.Append("{")
-            bufer.Append("""noKartu"":")
-            bufer.Append("""" & _strNoKartu & """") 'noKartu
-            bufer.Append(",")
-            bufer.Append("""tglSep"":")
-            bufer.Append("""" & _strTglSep & """") 'tglSep
-            bufer.Append(",")
-            bufer.Append("""tglRujukan"":")
-            bufer.Append("""" & _strTglRujukan & """") 'tglRujukan
-            bufer.Append(",")
-            bufer.Append("""noRujukan"":")
-            bufer.Append("""" & _strNoRujukan & """") 'noRujukan
-            bufer.Append(",")
-            bufer.Append("""ppkRujukan"":")
-            bufer.Append("""" & _strKdRujukan & """") 'ppkRujukan
-            bufer.Append(",")
-            bufer.Append("""ppkPelayanan"":")
-            bufer.Append("""" & _strppkPelayanan & """") 'ppkpelayanan
-            bufer.Append(",")
-            bufer.Append("""jnsPelayanan"":")
-            bufer.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
-            bufer.Append(",")
-            bufer.Append("""catatan"":")
-            bufer.Append("""" & _strCatatan & """") 'catatan
-            bufer.Append(",") 'diagnosa awal
-            bufer.Append("""diagAwal"":")
-            bufer.Append("""" & _strKdDiagAwal & """")
-            bufer.Append(",") 'Poli Tujuan
-            bufer.Append("""poliTujuan"":")
-            bufer.Append("""" & _strKdPoliTujuan & """")
-            bufer.Append(",") 'Kelas Perawatan
-            bufer.Append("""klsRawat"":")
-            bufer.Append("""" & _strKdKelas & """")
-            bufer.Append(",")
-            bufer.Append("""lakaLantas"":""")
-            bufer.Append("""")
-            bufer.Append(",")
-            bufer.Append("""lokasiLaka"":")
-            bufer.Append("""" & _strLokasiKasus & """")
-            bufer.Append(",") 'User
-            bufer.Append("""user"":")
-            bufer.Append("""" & _strUser & """")
-            bufer.Append(",") 'NoRM
-            bufer.Append("""noMr"":")
-            bufer.Append("""" & _strNoRM & """")
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append("}")
+            requestBody.Append("{")
+            requestBody.Append("""request"":")
+            requestBody.Append("{")
+            requestBody.Append("""t_sep"":")
+            requestBody.Append("{")
+            requestBody.Append("""noKartu"":")
+            requestBody.Append("""" & _strNoKartu & """") 'noKartu
+            requestBody.Append(",")
+            requestBody.Append("""tglSep"":")
+            requestBody.Append("""" & _strTglSep & """") 'tglSep
+            requestBody.Append(",")
+            requestBody.Append("""tglRujukan"":")
+            requestBody.Append("""" & _strTglRujukan & """") 'tglRujukan
+            requestBody.Append(",")
+            requestBody.Append("""noRujukan"":")
+            requestBody.Append("""" & _strNoRujukan & """") 'noRujukan
+            requestBody.Append(",")
+            requestBody.Append("""ppkRujukan"":")
+            requestBody.Append("""" & _strKdRujukan & """") 'ppkRujukan
+            requestBody.Append(",")
+            requestBody.Append("""ppkPelayanan"":")
+            requestBody.Append("""" & _strppkPelayanan & """") 'ppkpelayanan
+            requestBody.Append(",")
+            requestBody.Append("""jnsPelayanan"":")
+            requestBody.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
+            requestBody.Append(",")
+            requestBody.Append("""catatan"":")
+            requestBody.Append("""" & _strCatatan & """") 'catatan
+            requestBody.Append(",") 'diagnosa awal
+            requestBody.Append("""diagAwal"":")
+            requestBody.Append("""" & _strKdDiagAwal & """")
+            requestBody.Append(",") 'Poli Tujuan
+            requestBody.Append("""poliTujuan"":")
+            requestBody.Append("""" & _strKdPoliTujuan & """")
+            requestBody.Append(",") 'Kelas Perawatan
+            requestBody.Append("""klsRawat"":")
+            requestBody.Append("""" & _strKdKelas & """")
+            requestBody.Append(",")
+            requestBody.Append("""lakaLantas"":""")
+            requestBody.Append("""")
+            requestBody.Append(",")
+            requestBody.Append("""lokasiLaka"":")
+            requestBody.Append("""" & _strLokasiKasus & """")
+            requestBody.Append(",") 'User
+            requestBody.Append("""user"":")
+            requestBody.Append("""" & _strUser & """")
+            requestBody.Append(",") 'NoRM
+            requestBody.Append("""noMr"":")
+            requestBody.Append("""" & _strNoRM & """")
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append("}")
 
-            Dim sendData As Byte() = Encoding.UTF8.GetBytes(bufer.ToString())
+            Dim sendData As Byte() = Encoding.UTF8.GetBytes(requestBody.ToString())
             request.ContentLength = sendData.Length
             Dim writeStream As Stream = request.GetRequestStream()
             writeStream.Write(sendData, 0, sendData.Length)
@@ -201,7 +201,7 @@ Partial Public Class BPJSIntegration
             Dim response1 As String = CType(dict("response"), String)
             If Not response1 Is Nothing Then
                 _strNoSEP = dict("response").ToString()
-                If status <> 200 Then
+                If status <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
                     Message = dict("response").ToString()
                     result = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", Message, _strTglSep))
@@ -253,45 +253,45 @@ Partial Public Class BPJSIntegration
             SetRequestHeader(request)
             ServicePointManager.ServerCertificateValidationCallback = AddressOf customCertValidation
             'create input json
-            Dim bufer As New StringBuilder()
+            Dim requestBody As New StringBuilder()
 
-            bufer.Append("{")
-            bufer.Append("""request"":")
-            bufer.Append("{")
-            bufer.Append("""t_rujukan"":")
-            bufer.Append("{")
-            bufer.Append("""noRujukan"":")
-            bufer.Append("""" & _strNoRujukan & """") 'noRujukan
+            requestBody.Append("{")
+            requestBody.Append("""request"":")
+            requestBody.Append("{")
+            requestBody.Append("""t_rujukan"":")
+            requestBody.Append("{")
+            requestBody.Append("""noRujukan"":")
+            requestBody.Append("""" & _strNoRujukan & """") 'noRujukan
 
-            bufer.Append(",")
-            bufer.Append("""ppkDirujuk"":")
-            bufer.Append("""" & _strppkDirujuk & """") 'ppkDirujuk
-            bufer.Append(",")
-            bufer.Append("""tipe"":")
-            bufer.Append("""" & _strtipeRujukan & """") 'tipe
-            bufer.Append(",")
-            bufer.Append("""jnsPelayanan"":")
-            bufer.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
-            bufer.Append(",")
-            bufer.Append("""catatan"":")
-            bufer.Append("""" & _strKeterangan & """") 'catatan
-            bufer.Append(",")
-            bufer.Append("""diagRujukan"":")
-            bufer.Append("""" & _strKodeDiagnosa & """") 'diagRujukan
-            bufer.Append(",")
-            bufer.Append("""tipeRujukan"":")
-            bufer.Append("""" & _strtipeRujukan & """") 'tipeRujukan
-            bufer.Append(",")
-            bufer.Append("""poliRujukan"":")
-            bufer.Append("""" & _strKdPoliTujuan & """") 'poliRujukan
-            bufer.Append(",")
-            bufer.Append("""user"":")
-            bufer.Append("""" & _strUser & """") 'user
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append("}")
+            requestBody.Append(",")
+            requestBody.Append("""ppkDirujuk"":")
+            requestBody.Append("""" & _strppkDirujuk & """") 'ppkDirujuk
+            requestBody.Append(",")
+            requestBody.Append("""tipe"":")
+            requestBody.Append("""" & _strtipeRujukan & """") 'tipe
+            requestBody.Append(",")
+            requestBody.Append("""jnsPelayanan"":")
+            requestBody.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
+            requestBody.Append(",")
+            requestBody.Append("""catatan"":")
+            requestBody.Append("""" & _strKeterangan & """") 'catatan
+            requestBody.Append(",")
+            requestBody.Append("""diagRujukan"":")
+            requestBody.Append("""" & _strKodeDiagnosa & """") 'diagRujukan
+            requestBody.Append(",")
+            requestBody.Append("""tipeRujukan"":")
+            requestBody.Append("""" & _strtipeRujukan & """") 'tipeRujukan
+            requestBody.Append(",")
+            requestBody.Append("""poliRujukan"":")
+            requestBody.Append("""" & _strKdPoliTujuan & """") 'poliRujukan
+            requestBody.Append(",")
+            requestBody.Append("""user"":")
+            requestBody.Append("""" & _strUser & """") 'user
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append("}")
 
-            Dim sendData As Byte() = Encoding.UTF8.GetBytes(bufer.ToString())
+            Dim sendData As Byte() = Encoding.UTF8.GetBytes(requestBody.ToString())
             request.ContentLength = sendData.Length
             Dim writeStream As Stream = request.GetRequestStream()
             writeStream.Write(sendData, 0, sendData.Length)
@@ -375,131 +375,131 @@ Partial Public Class BPJSIntegration
             SetRequestHeader(request)
             ServicePointManager.ServerCertificateValidationCallback = AddressOf customCertValidation
             'create input json
-            Dim bufer As New StringBuilder()
+            Dim requestBody As New StringBuilder()
 
-            bufer.Append("{")
-            bufer.Append("""request"":")
-            bufer.Append("{")
-            bufer.Append("""t_sep"":")
-            bufer.Append("{")
-            bufer.Append("""noKartu"":")
-            bufer.Append("""" & _strNoKartu & """") 'noKartu
-            bufer.Append(",")
-            bufer.Append("""tglSep"":")
-            bufer.Append("""" & _strTglSep & """") 'tglSep
-            bufer.Append(",")
-            bufer.Append("""ppkPelayanan"":")
-            bufer.Append("""" & _strppkPelayanan & """") 'ppkpelayanan
-            bufer.Append(",")
-            bufer.Append("""jnsPelayanan"":")
-            bufer.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
-            bufer.Append(",")
-            bufer.Append("""klsRawat"":")
-            bufer.Append("""" & _strKdKelas & """") 'klsRawat
-            bufer.Append(",") 'NoRM
-            bufer.Append("""noMR"":")
-            bufer.Append("""" & _strNoRM & """")
-            bufer.Append(",")
-            bufer.Append("""rujukan"":")
-            bufer.Append("{")
-            bufer.Append("""asalRujukan"":")
-            bufer.Append("""" & _strasalRujukan & """") 'asalRujukan
-            bufer.Append(",")
-            bufer.Append("""tglRujukan"":")
-            bufer.Append("""" & _strTglRujukan & """") 'tglRujukan
-            bufer.Append(",")
-            bufer.Append("""noRujukan"":")
-            bufer.Append("""" & _strNoRujukan & """") 'noRujukan
-            bufer.Append(",")
-            bufer.Append("""ppkRujukan"":")
-            bufer.Append("""" & _strKdRujukan & """") 'ppkRujukan
-            bufer.Append("}")
-            bufer.Append(",")
-            bufer.Append("""catatan"":")
-            bufer.Append("""" & _strCatatan & """") 'catatan
-            bufer.Append(",") 'diagnosa awal
-            bufer.Append("""diagAwal"":")
-            bufer.Append("""" & _strKdDiagAwal & """")
-            bufer.Append(",") 'Poli Tujuan
-            bufer.Append("""poli"":")
-            bufer.Append("{")
-            bufer.Append("""tujuan"":")
-            bufer.Append("""" & _strKdPoliTujuan & """") 'tujuan
-            bufer.Append(",")
-            bufer.Append("""eksekutif"":")
-            bufer.Append("""" & _streksekutif & """") 'eksekutif
-            bufer.Append("}")
-            bufer.Append(",") 'cob
-            bufer.Append("""cob"":")
-            bufer.Append("{")
-            bufer.Append("""cob"":")
-            bufer.Append("""" & _strcob & """") 'cob
-            bufer.Append("}")
-            bufer.Append(",") 'katarak
-            bufer.Append("""katarak"":")
-            bufer.Append("{")
-            bufer.Append("""katarak"":")
-            bufer.Append("""" & _strkatarak & """") 'katarak
-            bufer.Append("}")
-            bufer.Append(",") 'jaminan
-            bufer.Append("""jaminan"":")
-            bufer.Append("{")
-            bufer.Append("""lakaLantas"":")
-            bufer.Append("""" & _strLakaLantas & """") 'lakaLantas
-            bufer.Append(",") 'penjamin
-            bufer.Append("""penjamin"":")
-            bufer.Append("{")
-            bufer.Append("""penjamin"":")
-            bufer.Append("""" & _strpenjamin & """") 'penjamin
-            bufer.Append(",") 'tglKejadian
-            bufer.Append("""tglKejadian"":")
-            bufer.Append("""" & _strTglKLL & """") 'tglKejadian
-            bufer.Append(",")
-            bufer.Append("""keterangan"":")
-            bufer.Append("""" & _strKetKLL & """") 'keterangan
-            bufer.Append(",") 'suplesi
-            bufer.Append("""suplesi"":")
-            bufer.Append("{")
-            bufer.Append("""suplesi"":")
-            bufer.Append("""" & _strSuplesi & """") 'suplesi
-            bufer.Append(",") 'noSepSuplesi
-            bufer.Append("""noSepSuplesi"":")
-            bufer.Append("""" & _strNoSuplesi & """") 'noSepSuplesi
-            bufer.Append(",") 'lokasiLaka
-            bufer.Append("""lokasiLaka"":")
-            bufer.Append("{")
-            bufer.Append("""kdPropinsi"":")
-            bufer.Append("""" & _strPropinsi & """") 'lokasiLaka.kdPropinsi
-            bufer.Append(",") 'lokasiLaka.kdKabupaten
-            bufer.Append("""kdKabupaten"":")
-            bufer.Append("""" & _strKabupaten & """") 'lokasiLaka.kdKabupaten
-            bufer.Append(",") 'lokasiLaka.kdKecamatan
-            bufer.Append("""kdKecamatan"":")
-            bufer.Append("""" & _strKecamatan & """") 'lokasiLaka.kdKecamatan
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append(",") 'skdp
-            bufer.Append("""skdp"":")
-            bufer.Append("{")
-            bufer.Append("""noSurat"":")
-            bufer.Append("""" & _strSKDP & """") 'skdp.noSurat
-            bufer.Append(",") 'skdp.kodeDPJP
-            bufer.Append("""kodeDPJP"":")
-            bufer.Append("""" & _strDPJP & """") 'skdp.kodeDPJP
-            bufer.Append("}")
-            bufer.Append(",")
-            bufer.Append("""noTelp"":")
-            bufer.Append("""" & _strnoTlp & """") 'noTelp
-            bufer.Append(",")
-            bufer.Append("""user"":")
-            bufer.Append("""" & _strUser & """") 'User
-            bufer.Append("}")
-            bufer.Append("}")
-            bufer.Append("}")
+            requestBody.Append("{")
+            requestBody.Append("""request"":")
+            requestBody.Append("{")
+            requestBody.Append("""t_sep"":")
+            requestBody.Append("{")
+            requestBody.Append("""noKartu"":")
+            requestBody.Append("""" & _strNoKartu & """") 'noKartu
+            requestBody.Append(",")
+            requestBody.Append("""tglSep"":")
+            requestBody.Append("""" & _strTglSep & """") 'tglSep
+            requestBody.Append(",")
+            requestBody.Append("""ppkPelayanan"":")
+            requestBody.Append("""" & _strppkPelayanan & """") 'ppkpelayanan
+            requestBody.Append(",")
+            requestBody.Append("""jnsPelayanan"":")
+            requestBody.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
+            requestBody.Append(",")
+            requestBody.Append("""klsRawat"":")
+            requestBody.Append("""" & _strKdKelas & """") 'klsRawat
+            requestBody.Append(",") 'NoRM
+            requestBody.Append("""noMR"":")
+            requestBody.Append("""" & _strNoRM & """")
+            requestBody.Append(",")
+            requestBody.Append("""rujukan"":")
+            requestBody.Append("{")
+            requestBody.Append("""asalRujukan"":")
+            requestBody.Append("""" & _strasalRujukan & """") 'asalRujukan
+            requestBody.Append(",")
+            requestBody.Append("""tglRujukan"":")
+            requestBody.Append("""" & _strTglRujukan & """") 'tglRujukan
+            requestBody.Append(",")
+            requestBody.Append("""noRujukan"":")
+            requestBody.Append("""" & _strNoRujukan & """") 'noRujukan
+            requestBody.Append(",")
+            requestBody.Append("""ppkRujukan"":")
+            requestBody.Append("""" & _strKdRujukan & """") 'ppkRujukan
+            requestBody.Append("}")
+            requestBody.Append(",")
+            requestBody.Append("""catatan"":")
+            requestBody.Append("""" & _strCatatan & """") 'catatan
+            requestBody.Append(",") 'diagnosa awal
+            requestBody.Append("""diagAwal"":")
+            requestBody.Append("""" & _strKdDiagAwal & """")
+            requestBody.Append(",") 'Poli Tujuan
+            requestBody.Append("""poli"":")
+            requestBody.Append("{")
+            requestBody.Append("""tujuan"":")
+            requestBody.Append("""" & _strKdPoliTujuan & """") 'tujuan
+            requestBody.Append(",")
+            requestBody.Append("""eksekutif"":")
+            requestBody.Append("""" & _streksekutif & """") 'eksekutif
+            requestBody.Append("}")
+            requestBody.Append(",") 'cob
+            requestBody.Append("""cob"":")
+            requestBody.Append("{")
+            requestBody.Append("""cob"":")
+            requestBody.Append("""" & _strcob & """") 'cob
+            requestBody.Append("}")
+            requestBody.Append(",") 'katarak
+            requestBody.Append("""katarak"":")
+            requestBody.Append("{")
+            requestBody.Append("""katarak"":")
+            requestBody.Append("""" & _strkatarak & """") 'katarak
+            requestBody.Append("}")
+            requestBody.Append(",") 'jaminan
+            requestBody.Append("""jaminan"":")
+            requestBody.Append("{")
+            requestBody.Append("""lakaLantas"":")
+            requestBody.Append("""" & _strLakaLantas & """") 'lakaLantas
+            requestBody.Append(",") 'penjamin
+            requestBody.Append("""penjamin"":")
+            requestBody.Append("{")
+            requestBody.Append("""penjamin"":")
+            requestBody.Append("""" & _strpenjamin & """") 'penjamin
+            requestBody.Append(",") 'tglKejadian
+            requestBody.Append("""tglKejadian"":")
+            requestBody.Append("""" & _strTglKLL & """") 'tglKejadian
+            requestBody.Append(",")
+            requestBody.Append("""keterangan"":")
+            requestBody.Append("""" & _strKetKLL & """") 'keterangan
+            requestBody.Append(",") 'suplesi
+            requestBody.Append("""suplesi"":")
+            requestBody.Append("{")
+            requestBody.Append("""suplesi"":")
+            requestBody.Append("""" & _strSuplesi & """") 'suplesi
+            requestBody.Append(",") 'noSepSuplesi
+            requestBody.Append("""noSepSuplesi"":")
+            requestBody.Append("""" & _strNoSuplesi & """") 'noSepSuplesi
+            requestBody.Append(",") 'lokasiLaka
+            requestBody.Append("""lokasiLaka"":")
+            requestBody.Append("{")
+            requestBody.Append("""kdPropinsi"":")
+            requestBody.Append("""" & _strPropinsi & """") 'lokasiLaka.kdPropinsi
+            requestBody.Append(",") 'lokasiLaka.kdKabupaten
+            requestBody.Append("""kdKabupaten"":")
+            requestBody.Append("""" & _strKabupaten & """") 'lokasiLaka.kdKabupaten
+            requestBody.Append(",") 'lokasiLaka.kdKecamatan
+            requestBody.Append("""kdKecamatan"":")
+            requestBody.Append("""" & _strKecamatan & """") 'lokasiLaka.kdKecamatan
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append(",") 'skdp
+            requestBody.Append("""skdp"":")
+            requestBody.Append("{")
+            requestBody.Append("""noSurat"":")
+            requestBody.Append("""" & _strSKDP & """") 'skdp.noSurat
+            requestBody.Append(",") 'skdp.kodeDPJP
+            requestBody.Append("""kodeDPJP"":")
+            requestBody.Append("""" & _strDPJP & """") 'skdp.kodeDPJP
+            requestBody.Append("}")
+            requestBody.Append(",")
+            requestBody.Append("""noTelp"":")
+            requestBody.Append("""" & _strnoTlp & """") 'noTelp
+            requestBody.Append(",")
+            requestBody.Append("""user"":")
+            requestBody.Append("""" & _strUser & """") 'User
+            requestBody.Append("}")
+            requestBody.Append("}")
+            requestBody.Append("}")
 
-            Dim sendData As Byte() = Encoding.UTF8.GetBytes(bufer.ToString())
+            Dim sendData As Byte() = Encoding.UTF8.GetBytes(requestBody.ToString())
             request.ContentLength = sendData.Length
             Dim writeStream As Stream = request.GetRequestStream()
             writeStream.Write(sendData, 0, sendData.Length)

@@ -17,7 +17,7 @@ Partial Public Class BPJSIntegration
         Dim str As String = String.Empty
         Dim reader As StreamReader
         Dim encodingType As Encoding
-        Dim HttpResult As Integer
+        Dim statusCode As Integer
         Dim response As String
         Dim x As JavaScriptSerializer
         Dim dict As Dictionary(Of String, Object)
@@ -146,11 +146,11 @@ Partial Public Class BPJSIntegration
 
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -162,22 +162,22 @@ Partial Public Class BPJSIntegration
                 str = reader.ReadToEnd()
                 reader.Close()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = str
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
-            strError = New String(dict2("message"))
+            Dim metaData As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
+            strError = New String(metaData("message"))
             response = dict("response")
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
                     strError = dict("response").ToString
                     str = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", strError, _strTglSep))
                 Else
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, strError)
                 End If
             Else
@@ -208,7 +208,7 @@ Partial Public Class BPJSIntegration
         Dim str As String = String.Empty
         Dim reader As StreamReader
         Dim encodingType As Encoding
-        Dim HttpResult As Integer
+        Dim statusCode As Integer
         Dim response As String
         Dim x As JavaScriptSerializer
         Dim dict As Dictionary(Of String, Object)
@@ -281,11 +281,11 @@ Partial Public Class BPJSIntegration
 
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -297,22 +297,22 @@ Partial Public Class BPJSIntegration
                 str = reader.ReadToEnd()
                 reader.Close()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = str
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
-            strError = New String(dict2("message"))
+            Dim metaData As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
+            strError = New String(metaData("message"))
             response = dict("response")
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
                     strError = dict("response").ToString
                     str = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", strError, _strTglSep))
                 Else
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, strError)
                 End If
             Else
@@ -343,7 +343,7 @@ Partial Public Class BPJSIntegration
         Dim str As String = String.Empty
         Dim reader As StreamReader
         Dim encodingType As Encoding
-        Dim HttpResult As Integer
+        Dim statusCode As Integer
         Dim x As JavaScriptSerializer
         Dim dict As Dictionary(Of String, Object)
         Try
@@ -363,11 +363,11 @@ Partial Public Class BPJSIntegration
 
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -379,17 +379,17 @@ Partial Public Class BPJSIntegration
                 str = reader.ReadToEnd()
                 reader.Close()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = str
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            If HttpResult <> 200 Then
+            If statusCode <> HttpStatusCode.OK Then
                 _strNoSEP = String.Empty
                 strError = dict("response").ToString
                 str = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", strError, _strTglSep))
             Else
-                _strNoSEP = New [String](dict("response"))
+                _strNoSEP = New String(dict("response"))
                 str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, strError)
             End If
         Catch ex As WebException
@@ -422,7 +422,7 @@ Partial Public Class BPJSIntegration
             httpReq = WebRequest.Create(url + "/Sep/updtglplg")
             Dim sParam As String
             Dim objStream As Stream
-            Dim HttpResult As Integer
+            Dim statusCode As Integer
             Dim response As String
             Dim x As JavaScriptSerializer
             Dim dict As Dictionary(Of String, Object)
@@ -452,11 +452,11 @@ Partial Public Class BPJSIntegration
             builder1.Append("}")
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -467,25 +467,25 @@ Partial Public Class BPJSIntegration
                 str = reader.ReadToEnd()
                 reader.Close()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = str
 
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
-            errordesc = New String(dict2("message"))
-            errorcode = New String(dict2("code"))
+            Dim metaData As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
+            errordesc = New String(metaData("message"))
+            errorcode = New String(metaData("code"))
             response = dict("response")
 
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
                     errordesc = dict("response").ToString
                     str = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", errordesc, _strTglSep))
                 Else
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, errordesc)
                 End If
             Else
@@ -496,7 +496,6 @@ Partial Public Class BPJSIntegration
             'WebException is thrown when an error occurs while the WebRequest is processing a request. You catch
             'the exception in the standard fashion.
             objWebResponse = CType(ex.Response, Net.HttpWebResponse)
-            Dim httpResp As Net.HttpWebResponse = objWebResponse
             Dim responseStream As Stream = objWebResponse.GetResponseStream()
             Using reader = New StreamReader(responseStream)
                 str = reader.ReadToEnd()
@@ -506,7 +505,7 @@ Partial Public Class BPJSIntegration
             Dim jsonString As String = str
             Dim x As JavaScriptSerializer = New JavaScriptSerializer()
             Dim dict As Dictionary(Of String, Object) = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            str = New [String](dict("response"))
+            str = New String(dict("response"))
             errordesc = str
 
         End Try
@@ -528,7 +527,7 @@ Partial Public Class BPJSIntegration
             Dim sParam As String
             Dim objStream As Stream
 
-            Dim HttpResult As Integer
+            Dim statusCode As Integer
             Dim response As String
             Dim x As JavaScriptSerializer
             Dim dict As Dictionary(Of String, Object)
@@ -554,11 +553,11 @@ Partial Public Class BPJSIntegration
             builder1.Append("}")
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -568,24 +567,24 @@ Partial Public Class BPJSIntegration
             Using (reader)
                 result = reader.ReadToEnd()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = result
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
-            strError = New String(dict2("message"))
-            ErrorCode = New String(dict2("code"))
+            Dim metaData As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
+            strError = New String(metaData("message"))
+            ErrorCode = New String(metaData("code"))
             response = dict("response")
 
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     result = String.Format("{0}|{1}|{2}", "0", "ERROR", strError)
                 Else
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     result = String.Format("{0}|{1}|{2}", "1", "OK", strError)
                 End If
             Else
@@ -627,7 +626,7 @@ Partial Public Class BPJSIntegration
             Dim sParam As String
             Dim objStream As Stream
 
-            Dim HttpResult As Integer
+            Dim statusCode As Integer
             Dim response As String
             Dim x As JavaScriptSerializer
             Dim dict As Dictionary(Of String, Object)
@@ -651,11 +650,11 @@ Partial Public Class BPJSIntegration
             builder1.Append("}")
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding
-            Dim Rslt() As Byte = textEncoding.GetBytes(sParam)
-            httpReq.ContentLength = Rslt.Length
+            Dim bodyBytes() As Byte = textEncoding.GetBytes(sParam)
+            httpReq.ContentLength = bodyBytes.Length
 
             objStream = httpReq.GetRequestStream()
-            objStream.Write(Rslt, 0, Rslt.Length)
+            objStream.Write(bodyBytes, 0, bodyBytes.Length)
             objStream.Close()
 
             objWebResponse = httpReq.GetResponse
@@ -665,24 +664,24 @@ Partial Public Class BPJSIntegration
             Using (reader)
                 result = reader.ReadToEnd()
             End Using
-            HttpResult = CInt(objWebResponse.StatusCode)
+            statusCode = CInt(objWebResponse.StatusCode)
 
             Dim jsonString As String = result
             x = New JavaScriptSerializer()
             dict = x.Deserialize(Of Dictionary(Of String, Object))(jsonString)
-            Dim dict2 As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
-            strError = New String(dict2("message"))
-            ErrorCode = New String(dict2("code"))
+            Dim metaData As Dictionary(Of String, Object) = CType(dict.Item("metaData"), Dictionary(Of String, Object))
+            strError = New String(metaData("message"))
+            ErrorCode = New String(metaData("code"))
             response = dict("response")
 
             If response IsNot Nothing Then
                 _strNoSEP = dict("response").ToString
-                If HttpResult <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoSEP = String.Empty
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     result = String.Format("{0}|{1}|{2}", "0", "ERROR", strError)
                 Else
-                    _strNoSEP = New [String](dict("response"))
+                    _strNoSEP = New String(dict("response"))
                     result = String.Format("{0}|{1}|{2}", "1", "OK", strError)
                 End If
             Else

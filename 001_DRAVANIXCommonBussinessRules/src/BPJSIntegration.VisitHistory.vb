@@ -20,18 +20,18 @@ Partial Public Class BPJSIntegration
         Dim httpWebRequest As HttpWebRequest = WebRequest.Create(url & "/SEP/peserta/" & NoPeserta)
         httpWebRequest.Method = "GET"
         Me.SetRequestHeader(httpWebRequest)
-        Dim encoding__1 As Encoding
+        Dim responseEncoding As Encoding
         Dim dtData As DataTable
 
-        Dim localreponse As String = String.Empty
+        Dim responseText As String = String.Empty
 
         Try
             Dim responseStream As StreamReader
             _httpWebResponse = httpWebRequest.GetResponse()
-            encoding__1 = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
-            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, encoding__1)
+            responseEncoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
+            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, responseEncoding)
             Try
-                localreponse = responseStream.ReadToEnd
+                responseText = responseStream.ReadToEnd
             Finally
                 If (Not responseStream Is Nothing) Then
                     responseStream.Dispose()
@@ -39,7 +39,7 @@ Partial Public Class BPJSIntegration
             End Try
 
             Dim responseCode As Integer = _httpWebResponse.StatusCode
-            Dim response As String = localreponse
+            Dim response As String = responseText
             Dim objData As New JavaScriptSerializer
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
             Dim metaData As Dictionary(Of String, Object) = result("metaData")
@@ -70,15 +70,15 @@ Partial Public Class BPJSIntegration
                 dtData = Me.ToDataTable(Of RiwayatKunjungan)(listRtnRiwayatKunjungan)
             Else
                 message = String.Format("Peserta tidak valid! Status Peserta '{0}'", message)
-                localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+                responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
             End If
 
             _httpWebResponse.Close()
 
         Catch wex As WebException
-            localreponse = If(localreponse = "null", "", localreponse)
+            responseText = If(responseText = "null", "", responseText)
             message = If(wex.Status = WebExceptionStatus.ProtocolError, String.Format("Peserta dengan Nomor Kartu {0} tidak ditemukan!", NoPeserta), wex.Message)
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
         Finally
             If Not IsNothing(_httpWebResponse) Then
                 _httpWebResponse.Close()
@@ -107,15 +107,15 @@ Partial Public Class BPJSIntegration
         SetRequestHeader(httpWebRequest)
         ServicePointManager.ServerCertificateValidationCallback = AddressOf customCertValidation
 
-        Dim localreponse As String = String.Empty
+        Dim responseText As String = String.Empty
         Try
             Dim responseStream As StreamReader
             _httpWebResponse = httpWebRequest.GetResponse()
-            Dim encoding__1 As Encoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
-            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, encoding__1)
+            Dim responseEncoding As Encoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
+            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, responseEncoding)
 
             Try
-                localreponse = responseStream.ReadToEnd
+                responseText = responseStream.ReadToEnd
             Finally
                 If (Not responseStream Is Nothing) Then
                     responseStream.Dispose()
@@ -123,7 +123,7 @@ Partial Public Class BPJSIntegration
             End Try
 
             Dim responseCode As Integer = _httpWebResponse.StatusCode
-            Dim response As String = localreponse
+            Dim response As String = responseText
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
@@ -147,13 +147,13 @@ Partial Public Class BPJSIntegration
                 dtData = Me.ToDataTable(Of SEPPropinsi)(listRtnSuplesi)
             Else
                 message = String.Format(message)
-                localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+                responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
 
             End If
             _httpWebResponse.Close()
         Catch wex As WebException
-            localreponse = If(localreponse = "null", "", localreponse)
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = If(responseText = "null", "", responseText)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
         Finally
             If Not IsNothing(_httpWebResponse) Then
                 _httpWebResponse.Close()
@@ -180,15 +180,15 @@ Partial Public Class BPJSIntegration
         SetRequestHeader(httpWebRequest)
         ServicePointManager.ServerCertificateValidationCallback = AddressOf customCertValidation
 
-        Dim localreponse As String = String.Empty
+        Dim responseText As String = String.Empty
         Try
 
             Dim responseStream As StreamReader
             _httpWebResponse = httpWebRequest.GetResponse()
-            Dim encoding__1 As Encoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
-            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, encoding__1)
+            Dim responseEncoding As Encoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
+            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, responseEncoding)
             Try
-                localreponse = responseStream.ReadToEnd
+                responseText = responseStream.ReadToEnd
             Finally
                 If (Not responseStream Is Nothing) Then
                     responseStream.Dispose()
@@ -196,7 +196,7 @@ Partial Public Class BPJSIntegration
             End Try
 
             Dim responseCode As Integer = _httpWebResponse.StatusCode
-            Dim response As String = localreponse
+            Dim response As String = responseText
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
@@ -209,12 +209,12 @@ Partial Public Class BPJSIntegration
             If mapResponse IsNot Nothing Then
                 Dim listRtnSEPFaskes2 As New List(Of SEPFaskes2)()
                 Dim listSEPFaskes2 As List(Of Dictionary(Of String, Object)) = DirectCast(mapResponse("rujukan"), IEnumerable).Cast(Of Dictionary(Of String, Object)).ToList()
-                For Each dataSEPFaskes2In In listSEPFaskes2
+                For Each dataSEPFaskes2 In listSEPFaskes2
                     Dim rtnRes As New SEPFaskes2()
-                    rtnRes.NoRujukan = dataSEPFaskes2In.Item("noKunjungan")
-                    rtnRes.TglRujukan = dataSEPFaskes2In.Item("tglKunjungan")
-                    rtnRes.ppkPerujuk = dataSEPFaskes2In.Item("provPerujuk")("nama")
-                    rtnRes.Spesialis = dataSEPFaskes2In.Item("poliRujukan")("nama")
+                    rtnRes.NoRujukan = dataSEPFaskes2.Item("noKunjungan")
+                    rtnRes.TglRujukan = dataSEPFaskes2.Item("tglKunjungan")
+                    rtnRes.ppkPerujuk = dataSEPFaskes2.Item("provPerujuk")("nama")
+                    rtnRes.Spesialis = dataSEPFaskes2.Item("poliRujukan")("nama")
 
                     listRtnSEPFaskes2.Add(rtnRes)
                 Next
@@ -223,11 +223,11 @@ Partial Public Class BPJSIntegration
             Else
                 message = String.Format(message)
             End If
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
             _httpWebResponse.Close()
         Catch wex As WebException
-            localreponse = If(localreponse = "null", "", localreponse)
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = If(responseText = "null", "", responseText)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
         Finally
             If Not IsNothing(_httpWebResponse) Then
                 _httpWebResponse.Close()
@@ -246,18 +246,18 @@ Partial Public Class BPJSIntegration
 
         httpWebRequest.Method = "GET"
         Me.SetRequestHeader(httpWebRequest)
-        Dim encoding__1 As Encoding
+        Dim responseEncoding As Encoding
 
-        Dim localreponse As String = String.Empty
+        Dim responseText As String = String.Empty
 
         Try
 
             Dim responseStream As StreamReader
             _httpWebResponse = httpWebRequest.GetResponse()
-            encoding__1 = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
-            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, encoding__1)
+            responseEncoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
+            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, responseEncoding)
             Try
-                localreponse = responseStream.ReadToEnd
+                responseText = responseStream.ReadToEnd
             Finally
                 If (Not responseStream Is Nothing) Then
                     responseStream.Dispose()
@@ -265,7 +265,7 @@ Partial Public Class BPJSIntegration
             End Try
 
             Dim responseCode As Integer = _httpWebResponse.StatusCode
-            Dim response As String = localreponse
+            Dim response As String = responseText
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
@@ -295,19 +295,19 @@ Partial Public Class BPJSIntegration
                 _dataTable = Me.ToDataTable(Of RiwayatKunjungan)(listRtnRiwayatKunjungan)
             Else
                 message = String.Format("Peserta tidak valid! Status Peserta '{0}'", message)
-                localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+                responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
             End If
 
             _httpWebResponse.Close()
 
         Catch wex As WebException
-            localreponse = If(localreponse = "null", "", localreponse)
+            responseText = If(responseText = "null", "", responseText)
 
             message = If(wex.Status = WebExceptionStatus.ProtocolError,
                 String.Format("Peserta dengan Nomor Kartu {0} tidak ditemukan!", NoPeserta),
                wex.Message)
 
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
         Finally
             If Not IsNothing(_httpWebResponse) Then
                 _httpWebResponse.Close()
@@ -327,18 +327,18 @@ Partial Public Class BPJSIntegration
 
         httpWebRequest.Method = "GET"
         Me.SetRequestHeader(httpWebRequest)
-        Dim encoding__1 As Encoding
+        Dim responseEncoding As Encoding
 
-        Dim localreponse As String = String.Empty
+        Dim responseText As String = String.Empty
 
         Try
 
             Dim responseStream As StreamReader
             _httpWebResponse = httpWebRequest.GetResponse()
-            encoding__1 = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
-            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, encoding__1)
+            responseEncoding = Encoding.GetEncoding(_httpWebResponse.CharacterSet)
+            responseStream = New StreamReader(_httpWebResponse.GetResponseStream, responseEncoding)
             Try
-                localreponse = responseStream.ReadToEnd
+                responseText = responseStream.ReadToEnd
             Finally
                 If (Not responseStream Is Nothing) Then
                     responseStream.Dispose()
@@ -346,7 +346,7 @@ Partial Public Class BPJSIntegration
             End Try
 
             Dim responseCode As Integer = _httpWebResponse.StatusCode
-            Dim response As String = localreponse
+            Dim response As String = responseText
             Dim objData As New JavaScriptSerializer
 
             Dim result As Dictionary(Of String, Object) = objData.Deserialize(Of Dictionary(Of String, Object))(response)
@@ -379,19 +379,19 @@ Partial Public Class BPJSIntegration
 
             Else
                 message = String.Format("Peserta tidak valid! Status Peserta '{0}'", message)
-                localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+                responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
             End If
 
             _httpWebResponse.Close()
 
         Catch wex As WebException
-            localreponse = If(localreponse = "null", "", localreponse)
+            responseText = If(responseText = "null", "", responseText)
 
             message = If(wex.Status = WebExceptionStatus.ProtocolError,
                 String.Format("Peserta dengan Nomor Kartu {0} tidak ditemukan!", NoPeserta),
                wex.Message)
 
-            localreponse = String.Format("{0}|{1}|{2}", "0", localreponse, message)
+            responseText = String.Format("{0}|{1}|{2}", "0", responseText, message)
         Finally
             If Not IsNothing(_httpWebResponse) Then
                 _httpWebResponse.Close()

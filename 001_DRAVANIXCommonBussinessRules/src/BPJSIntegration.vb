@@ -120,7 +120,6 @@ Partial Public Class BPJSIntegration
         _strppkPelayanan = kodeRS
     End Sub
     Private Sub SetRequestHeader(ByVal Request As HttpWebRequest)
-        Dim time As TimeSpan = DateTime.Now - New DateTime(1970, 1, 1, 0, 0, 0)
         ' This is whole seconds since the Unix epoch in UTC, e.g. 90 seconds past the epoch is
         ' sent as "90". CInt throws OverflowException once the count passes 2,147,483,647.
         Dim timeStamp As Int32 = CInt((DateTime.UtcNow - New DateTime(1970, 1, 1)).TotalSeconds)
@@ -184,33 +183,33 @@ Partial Public Class BPJSIntegration
                 responseText = reader.ReadToEnd()
             End Using
             Dim statusCode As Integer = response.StatusCode
-            Dim json As [String] = responseText
+            Dim json As String = responseText
             Dim jss As New System.Web.Script.Serialization.JavaScriptSerializer()
-            Dim dict = jss.Deserialize(Of Dictionary(Of [String], Object))(json)
-            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of [String], Object))
+            Dim dict = jss.Deserialize(Of Dictionary(Of String, Object))(json)
+            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of String, Object))
             ' JavaScriptSerializer yields JSON strings as String, which VB converts to Char()
             ' and back here. A numeric code or message would make this cast throw, and only
             ' WebException is caught.
-            ErrorCode = New [String](CType(dictmeta("code"), Char()))
-            message = New [String](CType(dictmeta("message"), Char()))
+            ErrorCode = New String(CType(dictmeta("code"), Char()))
+            message = New String(CType(dictmeta("message"), Char()))
 
             ' A missing "response" key throws KeyNotFoundException. A JSON null lands in the
             ' Else branch, and the method then returns Nothing.
-            Dim masterdan = DirectCast(dict("response"), Dictionary(Of [String], Object))
-            If masterdan IsNot Nothing Then
+            Dim dictResponse = DirectCast(dict("response"), Dictionary(Of String, Object))
+            If dictResponse IsNot Nothing Then
                 Dim master = New List(Of SEPPoli)
 
-                Dim listmaster As List(Of Dictionary(Of [String], Object))
+                Dim listmaster As List(Of Dictionary(Of String, Object))
 
                 If jns = "poli" Then
                     ' Each list entry must carry "kode" and "nama", or the loop throws.
-                    listmaster = DirectCast(masterdan("poli"), IEnumerable).Cast(Of Dictionary(Of [String], Object))().ToList()
+                    listmaster = DirectCast(dictResponse("poli"), IEnumerable).Cast(Of Dictionary(Of String, Object))().ToList()
                 Else
-                    listmaster = DirectCast(masterdan("list"), IEnumerable).Cast(Of Dictionary(Of [String], Object))().ToList()
+                    listmaster = DirectCast(dictResponse("list"), IEnumerable).Cast(Of Dictionary(Of String, Object))().ToList()
                 End If
 
 
-                For Each smaster As Dictionary(Of [String], Object) In listmaster
+                For Each smaster As Dictionary(Of String, Object) In listmaster
 
                     Dim tujuan As New SEPPoli()
                     tujuan.Kode = smaster("kode")
@@ -282,16 +281,16 @@ Partial Public Class BPJSIntegration
                 responseText = reader.ReadToEnd()
             End Using
             Dim statusCode As Integer = response.StatusCode
-            Dim json As [String] = responseText
+            Dim json As String = responseText
             Dim jss As New System.Web.Script.Serialization.JavaScriptSerializer()
-            Dim dict = jss.Deserialize(Of Dictionary(Of [String], Object))(json)
-            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of [String], Object))
-            message = New [String](CType(dictmeta("message"), Char()))
-            ErrorCode = New [String](CType(dictmeta("code"), Char()))
+            Dim dict = jss.Deserialize(Of Dictionary(Of String, Object))(json)
+            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of String, Object))
+            message = New String(CType(dictmeta("message"), Char()))
+            ErrorCode = New String(CType(dictmeta("code"), Char()))
 
             If responseText.Contains("200") Then
-                Dim masterdan = DirectCast(dict("response"), Dictionary(Of [String], Object))
-                Dim dictdataPasien = DirectCast(masterdan("peserta"), Dictionary(Of [String], Object))
+                Dim dictResponse = DirectCast(dict("response"), Dictionary(Of String, Object))
+                Dim dictdataPasien = DirectCast(dictResponse("peserta"), Dictionary(Of String, Object))
 
 
                 ' A null peserta raises a plain Exception carrying the service message. It is
@@ -301,26 +300,26 @@ Partial Public Class BPJSIntegration
                     Throw New Exception(message)
                 End If
 
-                _strNoKartu = New [String](CType(dictdataPasien("noKartu"), Char()))
-                _strNama = New [String](CType(dictdataPasien("nama"), Char()))
-                _strNIK = New [String](CType(dictdataPasien("nik"), Char()))
-                _strSex = New [String](CType(dictdataPasien("sex"), Char()))
-                _strTglLahir = New [String](CType(dictdataPasien("tglLahir"), Char()))
-                _strTglKartu = New [String](CType(dictdataPasien("tglCetakKartu"), Char()))
-                _strTMT = New [String](CType(dictdataPasien("tglTMT"), Char()))
-                _strTAT = New [String](CType(dictdataPasien("tglTAT"), Char()))
-                _strPISAT = New [String](CType(dictdataPasien("pisa"), Char()))
+                _strNoKartu = New String(CType(dictdataPasien("noKartu"), Char()))
+                _strNama = New String(CType(dictdataPasien("nama"), Char()))
+                _strNIK = New String(CType(dictdataPasien("nik"), Char()))
+                _strSex = New String(CType(dictdataPasien("sex"), Char()))
+                _strTglLahir = New String(CType(dictdataPasien("tglLahir"), Char()))
+                _strTglKartu = New String(CType(dictdataPasien("tglCetakKartu"), Char()))
+                _strTMT = New String(CType(dictdataPasien("tglTMT"), Char()))
+                _strTAT = New String(CType(dictdataPasien("tglTAT"), Char()))
+                _strPISAT = New String(CType(dictdataPasien("pisa"), Char()))
                 ' Chained indexing on an Object value is late-bound and needs Option Strict
                 ' Off. Each nested object (jenisPeserta, kelasTanggungan, provUmum,
                 ' statusPeserta) must be present, or the lookup throws.
-                _strKdJnsPeserta = New [String](CType(dictdataPasien("jenisPeserta")("kdJenisPeserta"), Char()))
-                _strNmJnsPeserta = New [String](CType(dictdataPasien("jenisPeserta")("nmJenisPeserta"), Char()))
-                _strKdKelas = New [String](CType(dictdataPasien("kelasTanggungan")("kdKelas"), Char()))
-                _strNmKelas = New [String](CType(dictdataPasien("kelasTanggungan")("nmKelas"), Char()))
-                _strKdRujukan = New [String](CType(dictdataPasien("provUmum")("kdProvider"), Char()))
-                _strNmRujukan = New [String](CType(dictdataPasien("provUmum")("nmProvider"), Char()))
-                _strStatusPesertaKode = New [String](CType(dictdataPasien("statusPeserta")("kode"), Char()))
-                _strStatusPesertaKeterangan = New [String](CType(dictdataPasien("statusPeserta")("keterangan"), Char()))
+                _strKdJnsPeserta = New String(CType(dictdataPasien("jenisPeserta")("kdJenisPeserta"), Char()))
+                _strNmJnsPeserta = New String(CType(dictdataPasien("jenisPeserta")("nmJenisPeserta"), Char()))
+                _strKdKelas = New String(CType(dictdataPasien("kelasTanggungan")("kdKelas"), Char()))
+                _strNmKelas = New String(CType(dictdataPasien("kelasTanggungan")("nmKelas"), Char()))
+                _strKdRujukan = New String(CType(dictdataPasien("provUmum")("kdProvider"), Char()))
+                _strNmRujukan = New String(CType(dictdataPasien("provUmum")("nmProvider"), Char()))
+                _strStatusPesertaKode = New String(CType(dictdataPasien("statusPeserta")("kode"), Char()))
+                _strStatusPesertaKeterangan = New String(CType(dictdataPasien("statusPeserta")("keterangan"), Char()))
 
                 ' On success the result reads "1|<raw JSON>|". The member details are then
                 ' available in the fields set above.
@@ -413,7 +412,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("}")
             requestBody.Append("}")
 
-            Dim data As [Byte]() = System.Text.Encoding.UTF8.GetBytes(requestBody.ToString())
+            Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(requestBody.ToString())
 
             ' ContentLength is the UTF-8 byte count, not the character count; "é" is one
             ' character but two bytes. It must be set before GetRequestStream is called.
@@ -433,19 +432,19 @@ Partial Public Class BPJSIntegration
                 reader.Close()
             End Using
             Dim statusCode As Integer = response.StatusCode
-            Dim json As [String] = responseText
+            Dim json As String = responseText
             Dim jss As New System.Web.Script.Serialization.JavaScriptSerializer()
-            Dim dict = jss.Deserialize(Of Dictionary(Of [String], Object))(json)
-            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of [String], Object))
-            message = New [String](CType(dictmeta("message"), Char()))
-            ErrorCode = New [String](CType(dictmeta("code"), Char()))
+            Dim dict = jss.Deserialize(Of Dictionary(Of String, Object))(json)
+            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of String, Object))
+            message = New String(CType(dictmeta("message"), Char()))
+            ErrorCode = New String(CType(dictmeta("code"), Char()))
 
             ' Success is decided by the service's metaData code, not the HTTP status. A code
             ' other than "200" raises a plain Exception. The WebException handler does not
             ' catch it, so it reaches the caller, and Finally still closes the response.
             If ErrorCode = "200" Then
-                Dim masterdan = DirectCast(dict("response"), Dictionary(Of [String], Object))
-                Dim masterruj = DirectCast(masterdan("rujukan"), Dictionary(Of [String], Object))
+                Dim dictResponse = DirectCast(dict("response"), Dictionary(Of String, Object))
+                Dim dictRujukan = DirectCast(dictResponse("rujukan"), Dictionary(Of String, Object))
 
 
                 If IsNothing(response) Then
@@ -453,7 +452,7 @@ Partial Public Class BPJSIntegration
                 End If
 
                 ' The referral number is kept for the caller to read after this returns.
-                _strNoRujukan = New [String](CType(masterruj("noRujukan"), Char()))
+                _strNoRujukan = New String(CType(dictRujukan("noRujukan"), Char()))
 
                 responseText = String.Format("{0}|{1}|{2}", "1", responseText, String.Empty)
             Else
@@ -527,7 +526,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("}")
             requestBody.Append("}")
 
-            Dim data As [Byte]() = System.Text.Encoding.UTF8.GetBytes(requestBody.ToString())
+            Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes(requestBody.ToString())
 
             Request.ContentLength = data.Length
 
@@ -544,16 +543,16 @@ Partial Public Class BPJSIntegration
             End Using
 
             Dim statusCode As Integer = response.StatusCode
-            Dim json As [String] = responseText
+            Dim json As String = responseText
             Dim jss As New System.Web.Script.Serialization.JavaScriptSerializer()
-            Dim dict = jss.Deserialize(Of Dictionary(Of [String], Object))(json)
-            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of [String], Object))
-            message = New [String](CType(dictmeta("message"), Char()))
-            ErrorCode = New [String](CType(dictmeta("code"), Char()))
-            Dim tes As String = dict("response")
-            If tes IsNot Nothing Then
+            Dim dict = jss.Deserialize(Of Dictionary(Of String, Object))(json)
+            Dim dictmeta = DirectCast(dict("metaData"), Dictionary(Of String, Object))
+            message = New String(CType(dictmeta("message"), Char()))
+            ErrorCode = New String(CType(dictmeta("code"), Char()))
+            Dim responseValue As String = dict("response")
+            If responseValue IsNot Nothing Then
                 _strNoKartu = dict("response").ToString
-                If statusCode <> 200 Then
+                If statusCode <> HttpStatusCode.OK Then
                     _strNoKartu = String.Empty
                     message = dict("response").ToString
                     responseText = String.Format("{0}|{1}|{2}", "0", "", String.Format("{0} (Tanggal SEP : {1}", message, _strTglSep))
@@ -562,7 +561,7 @@ Partial Public Class BPJSIntegration
                 ' This path only works when "response" is a JSON string. The result then reads
                 ' "1|<response text, trimmed>|<message>". Here the middle field carries the
                 ' returned value, whereas the other calls put the raw JSON there.
-                _strNoKartu = New [String](CType(dict("response"), Char()))
+                _strNoKartu = New String(CType(dict("response"), Char()))
                 responseText = String.Format("{0}|{1}|{2}", "1", _strNoKartu.Trim, message)
 
             Else

@@ -449,20 +449,20 @@ Public Class BPJSRegistration
     'check is sep exist
     Public Function IsSEPExist() As SqlBoolean
         Dim cmd As SqlCommand = New SqlCommand
-        Dim sqlDb As SqlDataAdapter
+        Dim da As SqlDataAdapter
         cmd.CommandText = "sprs_bpjs_SelectOnebySEP"
         cmd.CommandType = CommandType.StoredProcedure
         Dim dt As DataTable = New DataTable("bpjs_reg")
         ' The adapter keeps a reference to cmd, so assigning the connection on the next line still
         ' applies when Fill runs.
-        sqlDb = New SqlDataAdapter(cmd)
+        da = New SqlDataAdapter(cmd)
         cmd.Connection = _mainConnection
 
         Try
             cmd.Parameters.AddWithValue("@nosep", _NoSEP)
 
             _mainConnection.Open()
-            sqlDb.Fill(dt)
+            da.Fill(dt)
 
             ' Any returned row counts as existing. On an exception neither Return runs, and the
             ' function returns the default SqlBoolean, which is Null.
@@ -477,7 +477,7 @@ Public Class BPJSRegistration
         Finally
             _mainConnection.Close()
             cmd.Dispose()
-            sqlDb.Dispose()
+            da.Dispose()
         End Try
 
     End Function
@@ -485,11 +485,11 @@ Public Class BPJSRegistration
     'call Select No sep
     Public Function SelectCekRujukan() As DataTable
         Dim cmd As SqlCommand = New SqlCommand
-        Dim sqlDb As SqlDataAdapter
+        Dim da As SqlDataAdapter
         cmd.CommandText = "sprs_cekRujukan"
         cmd.CommandType = CommandType.StoredProcedure
         Dim dt As DataTable = New DataTable("ttidur")
-        sqlDb = New SqlDataAdapter(cmd)
+        da = New SqlDataAdapter(cmd)
         cmd.Connection = _mainConnection
 
         Try
@@ -497,7 +497,7 @@ Public Class BPJSRegistration
             cmd.Parameters.Add(New System.Data.SqlClient.SqlParameter("@noSEP", System.Data.SqlDbType.Char, 30, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", System.Data.DataRowVersion.Proposed, _NoSEP))
 
             _mainConnection.Open()
-            sqlDb.Fill(dt)
+            da.Fill(dt)
 
             Return dt
 
@@ -506,7 +506,7 @@ Public Class BPJSRegistration
         Finally
             _mainConnection.Close()
             cmd.Dispose()
-            sqlDb.Dispose()
+            da.Dispose()
         End Try
     End Function
 
@@ -587,11 +587,11 @@ Public Class BPJSRegistration
     'Select by nokartu
     Public Function SelectByNoKartu(ByVal appTujuan As String, ByVal tgl As SqlDateTime) As DataTable
         Dim cmd As SqlCommand = New SqlCommand
-        Dim sqlDb As SqlDataAdapter
+        Dim da As SqlDataAdapter
         cmd.CommandText = "sprs_bpjs_SelectForValidationByNoKartu"
         cmd.CommandType = CommandType.StoredProcedure
         Dim dt As DataTable = New DataTable("bpjs_reg")
-        sqlDb = New SqlDataAdapter(cmd)
+        da = New SqlDataAdapter(cmd)
         cmd.Connection = _mainConnection
 
         Try
@@ -600,7 +600,7 @@ Public Class BPJSRegistration
             cmd.Parameters.AddWithValue("@tgl", tgl)
 
             _mainConnection.Open()
-            sqlDb.Fill(dt)
+            da.Fill(dt)
 
             Return dt
 
@@ -609,18 +609,18 @@ Public Class BPJSRegistration
         Finally
             _mainConnection.Close()
             cmd.Dispose()
-            sqlDb.Dispose()
+            da.Dispose()
         End Try
     End Function
 
     'select by norm
     Public Function SelectByNorm(ByVal appTujuan As String, ByVal tgl As SqlDateTime) As DataTable
         Dim cmd As SqlCommand = New SqlCommand
-        Dim sqlDb As SqlDataAdapter
+        Dim da As SqlDataAdapter
         cmd.CommandText = "sprs_bpjs_SelectForValidation"
         cmd.CommandType = CommandType.StoredProcedure
         Dim dt As DataTable = New DataTable("bpjs_reg")
-        sqlDb = New SqlDataAdapter(cmd)
+        da = New SqlDataAdapter(cmd)
         cmd.Connection = _mainConnection
 
         Try
@@ -629,7 +629,7 @@ Public Class BPJSRegistration
             cmd.Parameters.AddWithValue("@tgl", tgl)
 
             _mainConnection.Open()
-            sqlDb.Fill(dt)
+            da.Fill(dt)
 
             Return dt
 
@@ -638,7 +638,7 @@ Public Class BPJSRegistration
         Finally
             _mainConnection.Close()
             cmd.Dispose()
-            sqlDb.Dispose()
+            da.Dispose()
         End Try
     End Function
 
@@ -648,13 +648,12 @@ Public Class BPJSRegistration
         'RESULT: "1806xx" pada DataRow Column "skdpMax"
         Get
             Dim cmd As SqlCommand = New SqlCommand
-            Dim sqlDb As SqlDataAdapter
-            Dim strSKDP, sSqlSKDP As String
-            Dim sBld As New System.Text.StringBuilder
+            Dim da As SqlDataAdapter
+            Dim strSKDP, newSKDP As String
             cmd.CommandText = "spSEP_GetMaxSKDP"
             cmd.CommandType = CommandType.StoredProcedure
             Dim dt As DataTable = New DataTable("bpjs_reg")
-            sqlDb = New SqlDataAdapter(cmd)
+            da = New SqlDataAdapter(cmd)
             cmd.Connection = _mainConnection
 
             Try
@@ -662,7 +661,7 @@ Public Class BPJSRegistration
                 cmd.Parameters.Add(New System.Data.SqlClient.SqlParameter("@datgltrans", tglTrans))
 
                 _mainConnection.Open()
-                sqlDb.Fill(dt)
+                da.Fill(dt)
 
                 ' With no row, or after a published exception, the getter ends without a Return.
                 ' The caller then gets the default SqlString, which is Null.
@@ -672,12 +671,12 @@ Public Class BPJSRegistration
                     ' numeric makes CInt throw, and the exception is published.
                     If Len(Trim(strSKDP)) > 0 Then
                         'NOMOR SKDP YUNG DAH ADA DAN SKARANG TINGGAL MENAMBAH DUA (2) DIGIT TERAKHIR
-                        sSqlSKDP = Format(tglTrans, "yy") & Format(tglTrans, "MM") & Format(CInt(Microsoft.VisualBasic.Right(strSKDP.Trim, 2)) + 1, "0#")
+                        newSKDP = Format(tglTrans, "yy") & Format(tglTrans, "MM") & Format(CInt(Microsoft.VisualBasic.Right(strSKDP.Trim, 2)) + 1, "0#")
                     Else
                         'NOMOR SKDP YANG AKAN KITA BUAT TERNYATA BELUM TERSEDIA/ADA
-                        sSqlSKDP = Format(tglTrans, "yy") & Format(tglTrans, "MM") & Format(1, "0#")
+                        newSKDP = Format(tglTrans, "yy") & Format(tglTrans, "MM") & Format(1, "0#")
                     End If
-                    Dim result As SqlString = New SqlString(sSqlSKDP)
+                    Dim result As SqlString = New SqlString(newSKDP)
 
                     Return result
                 End If
@@ -687,7 +686,7 @@ Public Class BPJSRegistration
             Finally
                 _mainConnection.Close()
                 cmd.Dispose()
-                sqlDb.Dispose()
+                da.Dispose()
             End Try
         End Get
     End Property
