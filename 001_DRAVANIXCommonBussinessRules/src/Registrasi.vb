@@ -404,7 +404,7 @@ Public Class Registrasi
 
             oSqlCmdHistItpi.Parameters.Add( _
                       New SqlParameter("@jam", SqlDbType.Char, 5, ParameterDirection.Input, False, _
-                      0, 0, "", DataRowVersion.Proposed, New SqlString(Format(Date.Now, "HH:mm"))))
+                      0, 0, "", DataRowVersion.Proposed, New SqlString(Format(Date.Now, Constants.FormatString.FORMAT_TIME))))
         Else
             oSqlCmdHistItpi.Parameters.Add( _
                       New SqlParameter("@tgl", SqlDbType.DateTime, 8, ParameterDirection.Input, False, _

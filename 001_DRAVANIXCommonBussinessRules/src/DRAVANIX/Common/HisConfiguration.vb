@@ -258,9 +258,9 @@ Namespace Global.DRAVANIX.Common
         Public Function Create(ByVal parent As Object, ByVal configContext As Object, ByVal input As XmlNode) As Object Implements IConfigurationSectionHandler.Create
             Dim config As NameValueCollection = Nothing
             Try
-                Dim result As NameValueSectionHandler = New NameValueSectionHandler()
+                Dim handler As NameValueSectionHandler = New NameValueSectionHandler()
 
-                config = DirectCast(result.Create(parent, configContext, input), NameValueCollection)
+                config = DirectCast(handler.Create(parent, configContext, input), NameValueCollection)
             Catch
             End Try
 
@@ -271,11 +271,8 @@ Namespace Global.DRAVANIX.Common
                 fieldConnectionString = DATAACCESS_CONNECTIONSTRING_DEFAULT
                 fieldConfigurationConnectionString = DATAACCESS_CONFIGURATION_CONNECTIONSTRING_DEFAULT
                 fieldPageCacheExpiresInSeconds = WEB_PAGECACHEEXPIRESINSECONDS_DEFAULT
-                ' The literal True and False here, and in the matching ReadSetting calls, mirror
-                ' WEB_ENABLEPAGECACHE_DEFAULT and WEB_ENABLESSL_DEFAULT. Changing those constants
-                ' alone does not change the values these fields actually receive.
-                fieldEnablePageCache = True
-                fieldEnableSsl = False
+                fieldEnablePageCache = WEB_ENABLEPAGECACHE_DEFAULT
+                fieldEnableSsl = WEB_ENABLESSL_DEFAULT
                 fieldKodeCabang = KODE_CABANG_DEFAULT
                 fieldReportsFolder = REPORTS_FOLDER_DEFAULT
                 fieldCustomReportsFolder = CUSTOM_REPORTS_FOLDER_DEFAULT
@@ -315,8 +312,8 @@ Namespace Global.DRAVANIX.Common
                 ' RSV2).
                 fieldConfigurationConnectionString = ApplicationConfiguration.ReadSetting(config, DATAACCESS_CONNECTIONSTRING, DATAACCESS_CONFIGURATION_CONNECTIONSTRING_DEFAULT)
                 fieldPageCacheExpiresInSeconds = ApplicationConfiguration.ReadSetting(config, WEB_PAGECACHEEXPIRESINSECONDS, WEB_PAGECACHEEXPIRESINSECONDS_DEFAULT)
-                fieldEnablePageCache = ApplicationConfiguration.ReadSetting(config, WEB_ENABLEPAGECACHE, True)
-                fieldEnableSsl = ApplicationConfiguration.ReadSetting(config, WEB_ENABLESSL, False)
+                fieldEnablePageCache = ApplicationConfiguration.ReadSetting(config, WEB_ENABLEPAGECACHE, WEB_ENABLEPAGECACHE_DEFAULT)
+                fieldEnableSsl = ApplicationConfiguration.ReadSetting(config, WEB_ENABLESSL, WEB_ENABLESSL_DEFAULT)
                 fieldKodeCabang = ApplicationConfiguration.ReadSetting(config, KODE_CABANG, KODE_CABANG_DEFAULT)
                 fieldReportsFolder = ApplicationConfiguration.ReadSetting(config, REPORTS_FOLDER, REPORTS_FOLDER_DEFAULT)
                 fieldCustomReportsFolder = ApplicationConfiguration.ReadSetting(config, CUSTOM_REPORTS_FOLDER, CUSTOM_REPORTS_FOLDER_DEFAULT)
@@ -509,9 +506,7 @@ Namespace Global.DRAVANIX.Common
         ''' </summary>
         Public Shared ReadOnly Property IsDisplayReportCriteria() As String
             Get
-                Dim isShowReportCriteria As String = "0"
-                isShowReportCriteria = Methods.GetSettingParameter("isDisplayReportCriteria", "RS_")
-                Return isShowReportCriteria
+                Return Methods.GetSettingParameter(Constants.Parameter.RS_IS_DISPLAY_REPORT_CRITERIA, Constants.ModuleID.SYSTEM_SETUP)
             End Get
         End Property
 
@@ -548,7 +543,7 @@ Namespace Global.DRAVANIX.Common
         Public Shared ReadOnly Property SetVar_KdJmBayarPerusahaan() As String
             Get
                 Dim setvar As New SetVar
-                fieldSetVarKdJmBayarPerusahaan = setvar.GetValue("kdjmbayarins", "RS_").Trim
+                fieldSetVarKdJmBayarPerusahaan = setvar.GetValue(Constants.Parameter.RS_PENJAMIN_BAYAR_INSTANSI, Constants.ModuleID.SYSTEM_SETUP).Trim
                 setvar = Nothing
                 Return fieldSetVarKdJmBayarPerusahaan
             End Get
