@@ -49,7 +49,6 @@ Public Class Appointment
    ''' </summary>
    Public Function Update_Reg()
        Dim objCmd As New SqlCommand
-       Dim strError As String
        With objCmd
            .CommandText = "dbo.[sprj_App_Update_Reg]"
            .CommandType = CommandType.StoredProcedure
@@ -84,7 +83,6 @@ Public Class Appointment
    ''' </summary>
    Public Overrides Function Update() As Boolean
        Dim objCmd As New SqlCommand
-       Dim strError As String
 
        With objCmd
            .CommandText = "dbo.[sprj_App_Update]"
@@ -133,7 +131,6 @@ Public Class Appointment
    ''' </summary>
    Public Function Update_Batal_app()
        Dim objCmd As New SqlCommand
-       Dim strError As String
        With objCmd
            .CommandText = "dbo.[sprj_App_Update_Batal]"
            .CommandType = CommandType.StoredProcedure
@@ -161,7 +158,6 @@ Public Class Appointment
    ''' </summary>
    Public Function Update_Batal_app_withJam()
        Dim objCmd As New SqlCommand
-       Dim strError As String
        With objCmd
            .CommandText = "dbo.[sprj_App_Update_JamBatal]"
            .CommandType = CommandType.StoredProcedure
@@ -189,7 +185,6 @@ Public Class Appointment
    ''' </summary>
    Public Function UpdateNormApp()
        Dim objCmd As New SqlCommand
-       Dim strError As String
 
        With objCmd
            .CommandText = "dbo.[sprj_App_Update_NoRM]"
@@ -317,7 +312,7 @@ Public Class Appointment
        With objcmd
            .CommandText = "dbo.[sprj_App_SelectAppNo]"
            .CommandType = CommandType.StoredProcedure
-           Dim dblP As Integer
+           Dim nextSeq As Integer
            Dim strP As String
            Dim strAppNo As String
            Dim objTable As New DataTable("appointment")
@@ -342,10 +337,10 @@ Public Class Appointment
                        ' characters or has non-digits there, this line throws and the method
                        ' returns Nothing.
                        strP = ProcessNull.GetString(objTable.Rows(0).Item("RCount")).Substring(6, 4)
-                       dblP = CInt(strP) + 1
+                       nextSeq = CInt(strP) + 1
                        ' "0###" pads to at least four digits. 9999 plus one gives "10000", which
                        ' makes the number eleven characters long.
-                       strAppNo = Format(_TglApp.Value, "yyMMdd") + Format(dblP, "0###")
+                       strAppNo = Format(_TglApp.Value, "yyMMdd") + Format(nextSeq, "0###")
                    End If
                Else
                    strAppNo = Format(_TglApp.Value, "yyMMdd") + "0001"
@@ -371,7 +366,6 @@ Public Class Appointment
        With objcmd
            .CommandText = "dbo.[sprj_App_SelectAppNo]"
            .CommandType = CommandType.StoredProcedure
-           Dim dblP As Integer
            Dim strP As String
            Dim strAppNo As String
            Dim objTable As New DataTable("appointment")

@@ -191,7 +191,6 @@ Public Class BerkasRM
     ''' Catch falls through without a Return.
     ''' </summary>
     Public Overrides Function SelectAll() As DataTable
-        Dim objDatatable As DataTable
         Dim cmdToExecute As New SqlCommand
         cmdToExecute.CommandText = "spri_Berkas_SelectAll"
         cmdToExecute.CommandType = CommandType.StoredProcedure
@@ -201,10 +200,9 @@ Public Class BerkasRM
         Try
             _mainConnection.Open()
             adapterER.Fill(myDatatable)
-            objDatatable = myDatatable
             ' Finally still runs after this Return, so the connection, command and adapter are
             ' released before the caller gets the table.
-            Return objDatatable
+            Return myDatatable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally

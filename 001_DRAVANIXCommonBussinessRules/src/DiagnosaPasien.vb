@@ -338,7 +338,7 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
         ' This name only labels the returned DataTable; it does not map any columns.
-        Dim myTableMapping As DataTable = New DataTable("ri_diagnosa")
+        Dim resultTable As DataTable = New DataTable("ri_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
@@ -346,9 +346,9 @@ Public Class DiagnosaPasien
             _mainConnection.Open()
             ' Fill leaves an already open connection open, so the Close in Finally is what
             ' releases it.
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
@@ -368,16 +368,16 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandText = "spri_diagnosa_SelectByNoReg"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim myTableMapping As DataTable = New DataTable("ri_diagnosa")
+        Dim resultTable As DataTable = New DataTable("ri_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
         Try
             cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _noreg))
             _mainConnection.Open()
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
@@ -397,7 +397,7 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandText = "sprj_diagnosa_SelectByKdDiagnosaNNoReg"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim myTableMapping As DataTable = New DataTable("rj_diagnosa")
+        Dim resultTable As DataTable = New DataTable("rj_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
@@ -405,9 +405,9 @@ Public Class DiagnosaPasien
             cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _noreg))
             cmdToExecute.Parameters.Add(New SqlParameter("@kddiagnosa", SqlDbType.Char, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _kddiagnosa))
             _mainConnection.Open()
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
@@ -426,7 +426,7 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandText = "sprj_Tindakan_SelectByNoregNobukti"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim myTableMapping As DataTable = New DataTable("ri_diagnosa")
+        Dim resultTable As DataTable = New DataTable("ri_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
@@ -435,9 +435,9 @@ Public Class DiagnosaPasien
             cmdToExecute.Parameters.Add(New SqlParameter("@nobukti", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _nobukti))
 
             _mainConnection.Open()
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
@@ -460,7 +460,7 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandText = "sprj_selectDiag_forKasusLama"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim myTableMapping As DataTable = New DataTable("rj_diagnosa")
+        Dim resultTable As DataTable = New DataTable("rj_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
@@ -468,9 +468,9 @@ Public Class DiagnosaPasien
             cmdToExecute.Parameters.Add(New SqlParameter("@norm", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _norm))
             cmdToExecute.Parameters.Add(New SqlParameter("@kddiagnosa", SqlDbType.Char, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _kddiagnosa))
             _mainConnection.Open()
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally
@@ -491,7 +491,7 @@ Public Class DiagnosaPasien
         cmdToExecute.CommandText = "sprj_DiagPsn_SelectByNoregNobukti"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim myTableMapping As DataTable = New DataTable("ri_diagnosa")
+        Dim resultTable As DataTable = New DataTable("ri_diagnosa")
         oSqlDataAdapter = New SqlDataAdapter(cmdToExecute)
         cmdToExecute.Connection = _mainConnection
 
@@ -499,9 +499,9 @@ Public Class DiagnosaPasien
             cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _noreg))
             cmdToExecute.Parameters.Add(New SqlParameter("@nobukti", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _nobukti))
             _mainConnection.Open()
-            oSqlDataAdapter.Fill(myTableMapping)
+            oSqlDataAdapter.Fill(resultTable)
 
-            oReturnValue = myTableMapping
+            oReturnValue = resultTable
         Catch ex As Exception
             ExceptionManager.Publish(ex)
         Finally

@@ -41,8 +41,7 @@ Public Class Price
                                            ByVal _noMember As String, _
                                            Optional ByVal _detailItemID As String = "") As Price
 
-        Dim ItemPrice As New Price
-        Dim _setvar As New SetVar
+        Dim result As New Price
         Dim _servicePrice As New ServicePrice
 
         Dim _rowPrice As DataRow = Nothing
@@ -55,28 +54,28 @@ Public Class Price
         If Not _rowPrice Is Nothing Then
             ' Each assignment converts implicitly to Decimal, so every column must hold a number.
             ' A DBNull value fails the conversion and throws.
-            ItemPrice.dkomptr1 = _rowPrice("BasePrice1")
-            ItemPrice.dkomptr2 = _rowPrice("BasePrice2")
-            ItemPrice.dkomptr3 = _rowPrice("BasePrice3")
-            ItemPrice.dkomptr4 = _rowPrice("BasePrice4")
+            result.dkomptr1 = _rowPrice("BasePrice1")
+            result.dkomptr2 = _rowPrice("BasePrice2")
+            result.dkomptr3 = _rowPrice("BasePrice3")
+            result.dkomptr4 = _rowPrice("BasePrice4")
 
-            ItemPrice.komptr1 = _rowPrice("Price1")
-            ItemPrice.komptr2 = _rowPrice("Price2")
-            ItemPrice.komptr3 = _rowPrice("Price3")
-            ItemPrice.komptr4 = _rowPrice("Price4")
+            result.komptr1 = _rowPrice("Price1")
+            result.komptr2 = _rowPrice("Price2")
+            result.komptr3 = _rowPrice("Price3")
+            result.komptr4 = _rowPrice("Price4")
 
-            ItemPrice.komptr1sl = _rowPrice("DeductiblePrice1")
-            ItemPrice.komptr2sl = _rowPrice("DeductiblePrice2")
-            ItemPrice.komptr3sl = _rowPrice("DeductiblePrice3")
-            ItemPrice.komptr4sl = _rowPrice("DeductiblePrice4")
+            result.komptr1sl = _rowPrice("DeductiblePrice1")
+            result.komptr2sl = _rowPrice("DeductiblePrice2")
+            result.komptr3sl = _rowPrice("DeductiblePrice3")
+            result.komptr4sl = _rowPrice("DeductiblePrice4")
 
-            ItemPrice.komptr1bb = _rowPrice("Discount1")
-            ItemPrice.komptr2bb = _rowPrice("Discount2")
-            ItemPrice.komptr3bb = _rowPrice("Discount3")
-            ItemPrice.komptr4bb = _rowPrice("Discount4")
+            result.komptr1bb = _rowPrice("Discount1")
+            result.komptr2bb = _rowPrice("Discount2")
+            result.komptr3bb = _rowPrice("Discount3")
+            result.komptr4bb = _rowPrice("Discount4")
         End If
         _servicePrice = Nothing
-        Return ItemPrice
+        Return result
 
     End Function
 
@@ -96,8 +95,7 @@ Public Class Price
                                               ByVal _complimentClassID As String, _
                                               ByVal _nomember As String) As Price
 
-        Dim ItemPrice As New Price
-        Dim _setvar As New SetVar
+        Dim result As New Price
         Dim _itemTarif As New ItemPrice
 
         Dim _rowPrice As DataRow = Nothing
@@ -111,31 +109,31 @@ Public Class Price
             ' Slot 1 carries the whole item value and slots 2 to 4 are set to zero, so the sum of
             ' the four slots equals slot 1. For example, a Price of 15000 gives komptr1 = 15000
             ' and komptr2 to komptr4 = 0, for a total of 15000.
-            ItemPrice.dkomptr1 = _rowPrice("BasePrice")
-            ItemPrice.dkomptr2 = 0
-            ItemPrice.dkomptr3 = 0
-            ItemPrice.dkomptr4 = 0
+            result.dkomptr1 = _rowPrice("BasePrice")
+            result.dkomptr2 = 0
+            result.dkomptr3 = 0
+            result.dkomptr4 = 0
 
-            ItemPrice.komptr1 = _rowPrice("Price")
-            ItemPrice.komptr2 = 0
-            ItemPrice.komptr3 = 0
-            ItemPrice.komptr4 = 0
+            result.komptr1 = _rowPrice("Price")
+            result.komptr2 = 0
+            result.komptr3 = 0
+            result.komptr4 = 0
 
-            ItemPrice.komptr1sl = _rowPrice("DeductiblePrice")
-            ItemPrice.komptr2sl = 0
-            ItemPrice.komptr3sl = 0
-            ItemPrice.komptr4sl = 0
+            result.komptr1sl = _rowPrice("DeductiblePrice")
+            result.komptr2sl = 0
+            result.komptr3sl = 0
+            result.komptr4sl = 0
 
-            ItemPrice.komptr1bb = _rowPrice("Discount")
-            ItemPrice.komptr2bb = 0
-            ItemPrice.komptr3bb = 0
-            ItemPrice.komptr4bb = 0
+            result.komptr1bb = _rowPrice("Discount")
+            result.komptr2bb = 0
+            result.komptr3bb = 0
+            result.komptr4bb = 0
         End If
         ' The lookup object is disposed once its table has been read. The returned Price holds its
         ' own Decimal values, which are copied by value.
         _itemTarif.Dispose()
         _itemTarif = Nothing
-        Return ItemPrice
+        Return result
 
     End Function
 

@@ -64,8 +64,8 @@ Public Class TindakanPasien
         cmdToExecute.CommandText = "sprj_Tindakan_SelectByNoregNobukti"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim strDiagnosaKeluarTable As DataTable = New datatable("ri_diagnosa")
-        Dim apDiagnosaKeluar As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+        Dim tblTindakan As DataTable = New datatable("ri_diagnosa")
+        Dim daTindakan As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
 
         ' The connection must be closed when this is called. Opening an already open connection
         ' throws, and the error is published like any other.
@@ -81,10 +81,10 @@ Public Class TindakanPasien
             _mainConnection.Open()
 
             'Execute the SQL Command and fill the table
-            apDiagnosaKeluar.Fill(strDiagnosaKeluarTable)
+            daTindakan.Fill(tblTindakan)
 
             'Return the table
-            Return strDiagnosaKeluarTable
+            Return tblTindakan
 
         Catch exp As Exception
             ' No Return runs after a published error, so the caller gets Nothing instead of a
@@ -94,7 +94,7 @@ Public Class TindakanPasien
             ' Close is allowed even when Open failed, so this cleanup runs on every path.
             _mainConnection.Close()
             cmdToExecute.Dispose()
-            apDiagnosaKeluar.Dispose()
+            daTindakan.Dispose()
         End Try
     End Function
 
@@ -107,8 +107,8 @@ Public Class TindakanPasien
         cmdToExecute.CommandText = "sprj_Tindakan_SelectByNoreg"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim strDiagnosaKeluarTable As DataTable = New datatable("rj_tindakan")
-        Dim apDiagnosaKeluar As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+        Dim tblTindakan As DataTable = New datatable("rj_tindakan")
+        Dim daTindakan As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
 
         cmdToExecute.Connection = _mainConnection
 
@@ -121,17 +121,17 @@ Public Class TindakanPasien
             _mainConnection.Open()
 
             'Execute the SQL Command and fill the table
-            apDiagnosaKeluar.Fill(strDiagnosaKeluarTable)
+            daTindakan.Fill(tblTindakan)
 
             'Return the table
-            Return strDiagnosaKeluarTable
+            Return tblTindakan
 
         Catch exp As Exception
             ExceptionManager.Publish(exp)
         Finally
             _mainConnection.Close()
             cmdToExecute.Dispose()
-            apDiagnosaKeluar.Dispose()
+            daTindakan.Dispose()
         End Try
     End Function
 
@@ -145,8 +145,8 @@ Public Class TindakanPasien
         cmdToExecute.CommandText = "sprj_Tindakan_SelectByNoregNobukti"
         cmdToExecute.CommandType = CommandType.StoredProcedure
 
-        Dim strDiagnosaKeluarTable As DataTable = New datatable("rj_tindakan")
-        Dim apDiagnosaKeluar As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+        Dim tblTindakan As DataTable = New datatable("rj_tindakan")
+        Dim daTindakan As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
 
         cmdToExecute.Connection = _mainConnection
 
@@ -160,17 +160,17 @@ Public Class TindakanPasien
             _mainConnection.Open()
 
             'Execute the SQL Command and fill the table
-            apDiagnosaKeluar.Fill(strDiagnosaKeluarTable)
+            daTindakan.Fill(tblTindakan)
 
             'Return the table
-            Return strDiagnosaKeluarTable
+            Return tblTindakan
 
         Catch exp As Exception
             ExceptionManager.Publish(exp)
         Finally
             _mainConnection.Close()
             cmdToExecute.Dispose()
-            apDiagnosaKeluar.Dispose()
+            daTindakan.Dispose()
         End Try
     End Function
 #End Region

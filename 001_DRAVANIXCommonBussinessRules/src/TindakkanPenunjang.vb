@@ -255,7 +255,7 @@ Public Class TindakkanPenunjang
 
     Public ReadOnly Property NewCounter() As String
         Get
-            Dim strReportNo As String
+            Dim strNewCounter As String
 
             Dim cmd As SqlCommand = New SqlCommand
             ' No parameters are sent, so the date prefix used below plays no part in choosing
@@ -281,14 +281,14 @@ Public Class TindakkanPenunjang
                         ' max ending in "0041" gives the suffix "0042". A suffix of 9999
                         ' becomes 10000, which makes the key one character longer. Non-digit
                         ' characters in those four positions make CInt throw.
-                        strReportNo = (Format(_tglinsert, "yyMMdd") & _
+                        strNewCounter = (Format(_tglinsert, "yyMMdd") & _
                                     Format(CInt(Right(strNumber.Trim, 4)) + 1, "0###"))
                     Else
                         ' A blank max starts the sequence at "0001".
-                        strReportNo = (Format(_tglinsert, "yyMMdd") & _
+                        strNewCounter = (Format(_tglinsert, "yyMMdd") & _
                                     Format(1, "0###"))
                     End If
-                    Return strReportNo
+                    Return strNewCounter
                 End If
             Catch exp As Exception
                 ExceptionManager.Publish(exp)
