@@ -176,7 +176,7 @@ Public Class LaporanRL
         Dim objCmd As SqlCommand = New SqlCommand
         ' SP is read before the Try. If SP was never set, SqlString.Value throws
         ' SqlNullValueException straight to the caller, and nothing is published.
-        objCmd.CommandText = strSP.Value.ToString
+        objCmd.CommandText = strSP.Value
         objCmd.CommandType = CommandType.StoredProcedure
         objCmd.Connection = _mainConnection
         Try
@@ -201,7 +201,7 @@ Public Class LaporanRL
 
     Public Function UpdateProses() As Boolean
         Dim objCmd As SqlCommand = New SqlCommand
-        objCmd.CommandText = strSP.Value.ToString
+        objCmd.CommandText = strSP.Value
         objCmd.CommandType = CommandType.StoredProcedure
         objCmd.Connection = _mainConnection
         Try
@@ -224,7 +224,7 @@ Public Class LaporanRL
     Public Overrides Function Update() As Boolean
 
         Dim objCmd As SqlCommand = New SqlCommand
-        objCmd.CommandText = strSP.Value.ToString
+        objCmd.CommandText = strSP.Value
         objCmd.CommandType = CommandType.StoredProcedure
         objCmd.Connection = _mainConnection
         Try
@@ -238,7 +238,7 @@ Public Class LaporanRL
             ' that is caught and published. A code that matches no branch still runs the
             ' procedure, with only the four period and report parameters. Worked example: "001"
             ' adds 13 parameters, so the call carries 17; "024" adds 16, so it carries 20.
-            If (strkdrptrl.Value.ToString = "001") Then
+            If (strkdrptrl.Value = "001") Then
                 objCmd.Parameters.Add(New SqlParameter("@AwalTri", strAwalTri))
                 objCmd.Parameters.Add(New SqlParameter("@masuk", strmasuk))
                 objCmd.Parameters.Add(New SqlParameter("@keluarhdp", strkeluarhdp))
@@ -253,24 +253,24 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@kelas3", strkelas3))
                 objCmd.Parameters.Add(New SqlParameter("@nonkelas", strnonkelas))
 
-            ElseIf (strkdrptrl.Value.ToString = "002" Or strkdrptrl.Value.ToString = "006" Or strkdrptrl.Value.ToString = "008") Then
+            ElseIf (strkdrptrl.Value = "002" Or strkdrptrl.Value = "006" Or strkdrptrl.Value = "008") Then
                 objCmd.Parameters.Add(New SqlParameter("@value", strValue))
 
-            ElseIf (strkdrptrl.Value.ToString = "009A" Or strkdrptrl.Value.ToString = "009B" _
-            Or strkdrptrl.Value.ToString = "009C" Or strkdrptrl.Value.ToString = "009D") Then
+            ElseIf (strkdrptrl.Value = "009A" Or strkdrptrl.Value = "009B" _
+            Or strkdrptrl.Value = "009C" Or strkdrptrl.Value = "009D") Then
                 objCmd.Parameters.Add(New SqlParameter("@value", strValue))
 
-            ElseIf (strkdrptrl.Value.ToString = "010" Or strkdrptrl.Value.ToString = "013") Then
+            ElseIf (strkdrptrl.Value = "010" Or strkdrptrl.Value = "013") Then
                 objCmd.Parameters.Add(New SqlParameter("@value", strValue))
 
-            ElseIf (strkdrptrl.Value.ToString = "016" Or strkdrptrl.Value.ToString = "018") Then
+            ElseIf (strkdrptrl.Value = "016" Or strkdrptrl.Value = "018") Then
                 objCmd.Parameters.Add(New SqlParameter("@Value", strValue))
 
-            ElseIf (strkdrptrl.Value.ToString = "003") Then
+            ElseIf (strkdrptrl.Value = "003") Then
                 objCmd.Parameters.Add(New SqlParameter("@baru", strbaru))
                 objCmd.Parameters.Add(New SqlParameter("@ulang", strulang))
 
-            ElseIf (strkdrptrl.Value.ToString = "004") Then
+            ElseIf (strkdrptrl.Value = "004") Then
                 objCmd.Parameters.Add(New SqlParameter("@beratbayiL", strberatbayiL))
                 objCmd.Parameters.Add(New SqlParameter("@beratbayiK", strberatbayiK))
                 objCmd.Parameters.Add(New SqlParameter("@RujukanJml", strRujukanJml))
@@ -279,7 +279,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@NonRujukanMati", strNonRujukanMati))
                 objCmd.Parameters.Add(New SqlParameter("@Dirujukkeatas", strDirujukkeatas))
 
-            ElseIf (strkdrptrl.Value.ToString = "005") Then
+            ElseIf (strkdrptrl.Value = "005") Then
                 objCmd.Parameters.Add(New SqlParameter("@khususkb", strkhususkb))
                 objCmd.Parameters.Add(New SqlParameter("@khususud", strkhususud))
                 objCmd.Parameters.Add(New SqlParameter("@besarkb", strbesarkb))
@@ -290,7 +290,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@kecilud", strkecilud))
                 objCmd.Parameters.Add(New SqlParameter("@poliklinik", strpoliklinik))
 
-            ElseIf (strkdrptrl.Value.ToString = "007") Then
+            ElseIf (strkdrptrl.Value = "007") Then
                 objCmd.Parameters.Add(New SqlParameter("@rujukan", strrujukan))
                 objCmd.Parameters.Add(New SqlParameter("@nonrujukan", strnonrujukan))
                 objCmd.Parameters.Add(New SqlParameter("@rawat", strrawat))
@@ -298,8 +298,8 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@pulang", strpulang))
                 objCmd.Parameters.Add(New SqlParameter("@matisblmrawat", strmatisblmrawat))
 
-            ElseIf (strkdrptrl.Value.ToString = "011A" Or strkdrptrl.Value.ToString = "011B" _
-            Or strkdrptrl.Value.ToString = "011C") Then
+            ElseIf (strkdrptrl.Value = "011A" Or strkdrptrl.Value = "011B" _
+            Or strkdrptrl.Value = "011C") Then
                 objCmd.Parameters.Add(New SqlParameter("@sederhana", strsederhana))
                 objCmd.Parameters.Add(New SqlParameter("@sedang", strsedang))
                 objCmd.Parameters.Add(New SqlParameter("@canggih", strcanggih))
@@ -307,7 +307,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@Konfirmasi", strKonfirmasi))
 
 
-            ElseIf (strkdrptrl.Value.ToString = "012A" Or strkdrptrl.Value.ToString = "012B") Then
+            ElseIf (strkdrptrl.Value = "012A" Or strkdrptrl.Value = "012B") Then
                 objCmd.Parameters.Add(New SqlParameter("@StokObat", strstokObat))
                 objCmd.Parameters.Add(New SqlParameter("@StokFormularium", strStokFormularium))
                 objCmd.Parameters.Add(New SqlParameter("@rj", strrj))
@@ -317,7 +317,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@jmlobat", strjmlobat))
 
 
-            ElseIf (strkdrptrl.Value.ToString = "014") Then
+            ElseIf (strkdrptrl.Value = "014") Then
                 ' strnonrujukan is also sent by form "007", so forms "007" and "014" share the
                 ' nonrujukan property.
                 objCmd.Parameters.Add(New SqlParameter("@nonrujukan", strnonrujukan))
@@ -329,7 +329,7 @@ Public Class LaporanRL
                 ' parameter name differ.
                 objCmd.Parameters.Add(New SqlParameter("@rujukatas", strrujukanatas))
 
-            ElseIf (strkdrptrl.Value.ToString = "015") Then
+            ElseIf (strkdrptrl.Value = "015") Then
                 objCmd.Parameters.Add(New SqlParameter("@pemasangan", strpemasangan))
                 objCmd.Parameters.Add(New SqlParameter("@pemutaran", strpemutaran))
                 objCmd.Parameters.Add(New SqlParameter("@ceramah", strceramah))
@@ -338,7 +338,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@pelatihan", strPelatihan))
                 objCmd.Parameters.Add(New SqlParameter("@lain", strlain))
 
-            ElseIf (strkdrptrl.Value.ToString = "017") Then
+            ElseIf (strkdrptrl.Value = "017") Then
                 objCmd.Parameters.Add(New SqlParameter("@AsalNegara", strAsalNegara))
                 objCmd.Parameters.Add(New SqlParameter("@StatusPegawai", strStatusPegawai))
                 objCmd.Parameters.Add(New SqlParameter("@LamaDomisili", strLamaDomisili))
@@ -346,7 +346,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@Jumlah", strJumlah))
 
 
-            ElseIf (strkdrptrl.Value.ToString = "019") Then
+            ElseIf (strkdrptrl.Value = "019") Then
                 objCmd.Parameters.Add(New SqlParameter("@dokterrs", strdokterrs))
                 objCmd.Parameters.Add(New SqlParameter("@TenagaKesLainRS", strTenagaKesLainRS))
                 objCmd.Parameters.Add(New SqlParameter("@nonkesrs", strnonkesrs))
@@ -355,8 +355,8 @@ Public Class LaporanRL
                 ' The nonkesinstansi property goes out as @nonkesInstan.
                 objCmd.Parameters.Add(New SqlParameter("@nonkesInstan", strnonkesinstansi))
 
-            ElseIf (strkdrptrl.Value.ToString = "020A" Or strkdrptrl.Value.ToString = "020B" _
-            Or strkdrptrl.Value.ToString = "020C" Or strkdrptrl.Value.ToString = "020D") Then
+            ElseIf (strkdrptrl.Value = "020A" Or strkdrptrl.Value = "020B" _
+            Or strkdrptrl.Value = "020C" Or strkdrptrl.Value = "020D") Then
                 objCmd.Parameters.Add(New SqlParameter("@Baik", strBaik))
                 ' @Sedang comes from strsedang, the same field that forms "011A" to "011C" send as
                 ' @sedang. One instance cannot hold two different values for these two form
@@ -373,19 +373,19 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@PerbaikanP", strPebaikanP))
                 objCmd.Parameters.Add(New SqlParameter("@PerbaikanN", strPerbaikanN))
 
-            ElseIf (strkdrptrl.Value.ToString = "021") Then
+            ElseIf (strkdrptrl.Value = "021") Then
                 objCmd.Parameters.Add(New SqlParameter("@kuratif", strkuratif))
                 objCmd.Parameters.Add(New SqlParameter("@Rehabilitatif", strRehabilitatif))
                 objCmd.Parameters.Add(New SqlParameter("@Aftercare", strAftercare))
 
-            ElseIf (strkdrptrl.Value.ToString = "022") Then
+            ElseIf (strkdrptrl.Value = "022") Then
                 objCmd.Parameters.Add(New SqlParameter("@SiklusPengobatan", strSiklusPengobatan))
                 ' kehamilan and THB are SqlDecimal, so these two go out as decimal parameters. The
                 ' other figures in this branch are integers.
                 objCmd.Parameters.Add(New SqlParameter("@Kehamilan", strkehamilan))
                 objCmd.Parameters.Add(New SqlParameter("@THB", strTHB))
 
-            ElseIf (strkdrptrl.Value.ToString = "023") Then
+            ElseIf (strkdrptrl.Value = "023") Then
                 objCmd.Parameters.Add(New SqlParameter("@keluarri", strkeluarri))
                 objCmd.Parameters.Add(New SqlParameter("@lamarawatri", strlamarawatri))
                 objCmd.Parameters.Add(New SqlParameter("@jmlrj", strjmlrj))
@@ -398,7 +398,7 @@ Public Class LaporanRL
                 objCmd.Parameters.Add(New SqlParameter("@Seharusnya", strseharusnya))
                 objCmd.Parameters.Add(New SqlParameter("@Diterima", strditerima))
 
-            ElseIf (strkdrptrl.Value.ToString = "024") Then
+            ElseIf (strkdrptrl.Value = "024") Then
 
                 objCmd.Parameters.Add(New SqlParameter("@RSTKali", strRSTKali))
                 objCmd.Parameters.Add(New SqlParameter("@RSTRS", strRSTRS))
@@ -446,7 +446,7 @@ Public Class LaporanRL
     ''' </summary>
     Public Function UpdateStatusPosting() As Boolean
         Dim objCmd As SqlCommand = New SqlCommand
-        objCmd.CommandText = strSP.Value.ToString
+        objCmd.CommandText = strSP.Value
         objCmd.CommandType = CommandType.StoredProcedure
         objCmd.Connection = _mainConnection
         Try

@@ -14,7 +14,7 @@ Namespace Global.DRAVANIX.Common
         ''' </summary>
         Public Shared Sub Publish(ByVal e As Exception)
             ' publish exception by using applicationlog
-            ApplicationLog.WriteError(e.Message.ToString)
+            ApplicationLog.WriteError(e.Message)
             ' the line below throws exception so that it can be caught by dispatcher   
             Throw New Exception(e.Message)
         End Sub

@@ -45,8 +45,6 @@ Public NotInheritable Class saveerror
         Dim _cmd As New SqlCommand
         _cmd.CommandText = "dbo.spgl_deleteexception"
         _cmd.CommandType = CommandType.StoredProcedure
-        Dim _dt As New DataTable("ex")
-        Dim _da As New SqlDataAdapter(_cmd)
         _cmd.Connection = cn
         Try
             _cmd.Parameters.Add(New SqlParameter("@modul", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, modul))
@@ -58,7 +56,6 @@ Public NotInheritable Class saveerror
         Finally
             cn.Close()
             _cmd.Dispose()
-            _da.Dispose()
         End Try
     End Function
 
@@ -70,8 +67,6 @@ Public NotInheritable Class saveerror
         Dim _cmd As New SqlCommand
         _cmd.CommandText = "dbo.spgl_saveexception"
         _cmd.CommandType = CommandType.StoredProcedure
-        Dim _dt As New DataTable("ex")
-        Dim _da As New SqlDataAdapter(_cmd)
         _cmd.Connection = cn
         Try
             ' The module goes as Char with size 10 and the date as DateTime.
@@ -86,7 +81,6 @@ Public NotInheritable Class saveerror
         Finally
             cn.Close()
             _cmd.Dispose()
-            _da.Dispose()
         End Try
     End Function
 
