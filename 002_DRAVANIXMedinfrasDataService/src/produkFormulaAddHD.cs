@@ -279,11 +279,8 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal TCN;
-                // Both operands are already decimal, so Convert.ToDecimal returns them unchanged.
                 // Example: 200 + 20 gives 220.
-                TCN = Convert.ToDecimal(CreditNote) + Convert.ToDecimal(PPN_CN);
-                return TCN;
+                return CreditNote + PPN_CN;
             }
 
         }
@@ -294,10 +291,8 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal Tdisc;
                 // Example: Disc_Dt 30 and Disc_Hd 20 give 50.
-                Tdisc = Convert.ToDecimal(Disc_Dt) + Convert.ToDecimal(Disc_Hd);
-                return Tdisc;
+                return Disc_Dt + Disc_Hd;
             }
 
         }
@@ -308,10 +303,8 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal Tmaterai;
                 // Example: meteraidt 3 and meteraihd 3 give 6.
-                Tmaterai = Convert.ToDecimal(meteraidt) + Convert.ToDecimal(meteraihd);
-                return Tmaterai;
+                return meteraidt + meteraihd;
             }
 
         }
@@ -323,12 +316,10 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal Total;
                 // Discounts and credit notes are grouped and subtracted together, after PPN and
                 // both meterai amounts are added. Example: Jumlah 1000, PPN 100, TMaterai 6, Tdisc
                 // 50, TCN 20 gives 1000 + 100 + 6 - 70 = 1036.
-                Total = Jumlah + PPN + TMaterai - (Tdisc + TCN);
-                return Total;
+                return Jumlah + PPN + TMaterai - (Tdisc + TCN);
             }
 
         }
@@ -1133,11 +1124,8 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal TotalPiutang;
-                // Example: PP 250000 and PPI 50000 give 300000. Both are decimal, so the
-                // conversions change nothing.
-                TotalPiutang = Convert.ToDecimal(PP) + Convert.ToDecimal(PPI);
-                return TotalPiutang;
+                // Example: PP 250000 and PPI 50000 give 300000.
+                return PP + PPI;
             }
 
         }

@@ -80,11 +80,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                // Both operands are already decimal, so each Convert.ToDecimal returns its value
-                // unchanged and the subtraction is plain decimal arithmetic.
-                decimal total = Convert.ToDecimal(totpiutang) - Convert.ToDecimal(Payment);
-
-                return total;
+                return totpiutang - Payment;
             }
         }
 

@@ -61,8 +61,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal totalPiutang = PiutangInstansi + PiutangPribadi;
-                return totalPiutang;
+                return PiutangInstansi + PiutangPribadi;
             }
         }
 
@@ -74,8 +73,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal total = Bayar2 + Bayar3 + Bayar4 + Bayar5;
-                return total;
+                return Bayar2 + Bayar3 + Bayar4 + Bayar5;
             }
         }
 

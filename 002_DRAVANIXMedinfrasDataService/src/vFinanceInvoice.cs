@@ -398,7 +398,6 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal TotalReturn = 0;
                 // The null check comes first because StartsWith on a null string throws; a null
                 // ReceiveNo therefore falls into the credit-note branch.
                 if (ReceiveNo != null && ReceiveNo.StartsWith("TR", StringComparison.Ordinal))
@@ -407,9 +406,7 @@ namespace DRAVANIX.Medinfras.Data.Service
                 }
                 else
                 {
-                    // The assignment to TotalReturn has no other effect; the sum is what is
-                    // returned.
-                    return TotalReturn = this.CreditNote + this.CreditNoteVAT;   
+                    return this.CreditNote + this.CreditNoteVAT;
                 }
             }
         }
@@ -422,11 +419,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal total = 0;
-
-                total = this.Discount1 + this.Discount2;
-
-                return total;
+                return this.Discount1 + this.Discount2;
             }
         }
 
@@ -439,12 +432,9 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal Subtotal = 0;
                 // Convert.ToDecimal throws OverflowException when the double is NaN, infinite or
                 // beyond decimal's range.
-                Subtotal = Convert.ToDecimal(this.ReceiveQty) * this.Price - this.TotalDiscount;
-                return Subtotal;
-
+                return Convert.ToDecimal(this.ReceiveQty) * this.Price - this.TotalDiscount;
             }
         }
 
@@ -456,10 +446,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal DiscountHDT = 0;
-                DiscountHDT = this.DiscountHeader + this.DiscountDetail;
-                return DiscountHDT;
-
+                return this.DiscountHeader + this.DiscountDetail;
             }
         }
 

@@ -152,11 +152,9 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                double total = 0;
                 // Both decimals become doubles before the subtraction, so values with many
                 // significant digits can lose precision in the result.
-                total = Convert.ToDouble(Payment) - Convert.ToDouble(AP);
-                return total;
+                return Convert.ToDouble(Payment) - Convert.ToDouble(AP);
             }
         }
         #endregion

@@ -54,8 +54,7 @@ namespace DRAVANIX.Medinfras.Data.Service
                 // Convert.ToDecimal throws OverflowException for a double outside the decimal
                 // range, or for NaN or infinity, so a bad value in either column fails the read of
                 // Total.
-                decimal total = Convert.ToDecimal(tpasien) + Convert.ToDecimal(tinstansi);
-                return total;
+                return Convert.ToDecimal(tpasien) + Convert.ToDecimal(tinstansi);
             }
         }
 
@@ -66,8 +65,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal total = Convert.ToDecimal(qtyinstansi) + Convert.ToDecimal(qtypasien);
-                return total;
+                return Convert.ToDecimal(qtyinstansi) + Convert.ToDecimal(qtypasien);
             }
         }
 

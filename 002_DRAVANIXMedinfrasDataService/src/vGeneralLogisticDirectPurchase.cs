@@ -223,12 +223,12 @@ namespace DRAVANIX.Medinfras.Data.Service
             get
             {
                 decimal result = (Convert.ToDecimal(this.Qty) * Convert.ToDecimal(this.Price)) - this.DiscAmount;
-                decimal HeaderVAT;
+                decimal vat;
                 if (this.IsVAT)
-                    HeaderVAT = Convert.ToDecimal(this.HeaderVAT);
+                    vat = Convert.ToDecimal(this.HeaderVAT);
                 else
-                    HeaderVAT = 0;
-                result += (HeaderVAT * result) / 100;
+                    vat = 0;
+                result += (vat * result) / 100;
                 return result;
             }
         }

@@ -158,8 +158,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal result = (Convert.ToDecimal(this.ReturnQty) * Convert.ToDecimal(this.Price)) - Convert.ToDecimal(this.Discount);
-                return result;
+                return (Convert.ToDecimal(this.ReturnQty) * this.Price) - Convert.ToDecimal(this.Discount);
             }
         }
 
@@ -173,9 +172,7 @@ namespace DRAVANIX.Medinfras.Data.Service
             {
                 // A Discount at or above the gross amount makes the subtotal zero or negative, and
                 // nothing here clamps it.
-                decimal discount = Convert.ToDecimal(Discount);
-                decimal subTotalHarga = (Convert.ToDecimal(ReturnQty) * Price) - discount;
-                return subTotalHarga;
+                return (Convert.ToDecimal(ReturnQty) * Price) - Convert.ToDecimal(Discount);
             }
         }
         #endregion 

@@ -612,9 +612,7 @@ namespace DRAVANIX.Medinfras.Data.Service
             {
                 // Decimal addition throws OverflowException instead of wrapping if the sum exceeds
                 // decimal's range.
-                decimal _hargaitem = CompTariff1 + CompTariff2 + CompTariff3 + CompTariff4;
-
-                return _hargaitem;
+                return CompTariff1 + CompTariff2 + CompTariff3 + CompTariff4;
             }
         }
 
@@ -627,9 +625,7 @@ namespace DRAVANIX.Medinfras.Data.Service
             get
             {
                 // Any component left at its default of 0 simply adds nothing to the sum.
-                decimal _totalpackagediscount = PackageDiscount1 + PackageDiscount2 + PackageDiscount3 + PackageDiscount4;
-
-                return _totalpackagediscount;
+                return PackageDiscount1 + PackageDiscount2 + PackageDiscount3 + PackageDiscount4;
             }
         }
 

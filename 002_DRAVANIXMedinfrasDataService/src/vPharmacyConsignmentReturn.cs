@@ -172,8 +172,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal tot = Convert.ToDecimal(this.ReturQty) * this.Price;
-                return tot;
+                return Convert.ToDecimal(this.ReturQty) * this.Price;
             }
         }
 
@@ -186,8 +185,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal tof = this.Total - this.Discount;
-                return tof;
+                return this.Total - this.Discount;
             }
         }
 
@@ -199,18 +197,15 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                decimal pajak;
                 if (this.IsVAT)
                 {
                     // Multiplying before dividing by 100 keeps the full decimal precision. No
                     // rounding is applied, so fractional tax values pass through to FinalPrice.
-                    pajak = new Decimal(10) * this.Priceafterdisc / new Decimal(100);
-                    return pajak;
+                    return 10m * this.Priceafterdisc / 100m;
                 }
                 else 
                 {
-                    pajak = new Decimal(0);
-                    return pajak;
+                    return 0m;
                 }
             }
         }
@@ -221,8 +216,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         public decimal FinalPrice 
         {
             get {
-                decimal amount = this.Priceafterdisc + this.Pajak;
-                return amount;
+                return this.Priceafterdisc + this.Pajak;
             }
         }
         #endregion

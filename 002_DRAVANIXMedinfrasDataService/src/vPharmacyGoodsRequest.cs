@@ -199,8 +199,8 @@ namespace DRAVANIX.Medinfras.Data.Service
                 // time on 1 January 1900 therefore counts as the placeholder. An unset field
                 // holding DateTime's default of 1 January 0001 does not match, and would print as
                 // 01-Jan-0001.
-                if (_GoodsRequestApprovalDate.ToString("dd-MM-yyyy") != "01-01-1900")
-                    return _GoodsRequestApprovalDate.ToString("dd-MMM-yyyy");
+                if (_GoodsRequestApprovalDate.ToString(Constant.ConstantDate.DEFAULT_FORMAT) != Constant.ConstantDate.DEFAULT_NULL)
+                    return _GoodsRequestApprovalDate.ToString(Constant.ConstantDate.DATE_FORMAT_1);
                 else
                     return string.Empty;
             }

@@ -208,8 +208,7 @@ namespace DRAVANIX.Medinfras.Data.Service
 			{
 				if (this.isppn)
 				{
-					decimal _ppn = Convert.ToDecimal(ppn);
-					return _ppn;
+					return Convert.ToDecimal(ppn);
 				}
 				else
 				{

@@ -251,9 +251,9 @@ namespace DRAVANIX.Medinfras.Data.Service
                 // "Realisasi PO" when processed, otherwise "Belum Realisasi". Report text may
                 // match these exact strings, so change them in both places.
                 if (IsProcessed)
-                    return string.Format("Realisasi PO");
+                    return "Realisasi PO";
                 else
-                    return string.Format("Belum Realisasi");
+                    return "Belum Realisasi";
             }
         }
     }

@@ -147,11 +147,9 @@ namespace DRAVANIX.Medinfras.Data.Service
                 // Throws OverflowException if ReturnQty is NaN, infinite or beyond the decimal
                 // range.
                 decimal qty = Convert.ToDecimal(ReturnQty);
-                decimal totalQty = qty * Price;
-                // Discount is already a decimal, so this conversion leaves the value unchanged.
-                decimal totalDisc = Convert.ToDecimal(Discount);
+                decimal grossAmount = qty * Price;
 
-                decimal total = totalQty - totalDisc;
+                decimal total = grossAmount - Discount;
 
                 // Rounds to a whole number using banker's rounding, the Math.Round default. For
                 // example 3 × 1,250.50 − 1,000 = 2,751.50 becomes 2,752, and 2,750.50 becomes

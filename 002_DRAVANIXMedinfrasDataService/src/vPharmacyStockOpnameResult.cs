@@ -160,7 +160,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                return Convert.ToDecimal(Convert.ToDecimal(DifferenceQty) * StockPrice);
+                return DifferenceQty * StockPrice;
             }
         }
 
@@ -172,7 +172,7 @@ namespace DRAVANIX.Medinfras.Data.Service
         {
             get
             {
-                return Convert.ToDecimal(Convert.ToDecimal(ResultQty) * StockPrice);
+                return ResultQty * StockPrice;
             }
         }
 

@@ -47,7 +47,7 @@ namespace DRAVANIX.Valsazo.Data.Service
         {
             // The "MMM" month abbreviation comes from the current thread culture, so the text
             // changes with the server or user locale. An unset date prints as DateTime.MinValue.
-            get { return this._RegistrationDate.ToString("dd-MMM-yyyy"); }
+            get { return this._RegistrationDate.ToString(Constant.ConstantDate.DATE_FORMAT_1); }
         }
 
         [DRAVANIX.Data.Core.Dal.ColumnAttribute(Name = "RegistrationTime", DataType = "String")]
