@@ -440,7 +440,7 @@ class Col
             : type == typeof(decimal) ? ((byte)0x6A, 17) : type == typeof(DateTime) ? (pgType == "date" ? (byte)0x28 : (byte)0x2A, 0)
             : type == typeof(byte[]) ? ((byte)0xA5, vs.All(v => ((byte[])v).Length <= 8000) ? 8000 : 0xFFFF)
             : ((byte)0xE7, vs.All(v => Str(v).Length <= 4000) ? 8000 : 0xFFFF);
-        if (t == 0x6A) scale = vs.Select(v => (int)((decimal.GetBits((decimal)v)[3] >> 16) & 0xFF)).DefaultIfEmpty(0).Max();
+        if (t == 0x6A) scale = vs.Select(v => (decimal.GetBits((decimal)v)[3] >> 16) & 0xFF).DefaultIfEmpty(0).Max();
         // the smallest precision that holds the column's values, so a value read back fits a parameter of the same type
         if (t == 0x6A) precision = Math.Min(38, scale + Math.Max(1, vs.Select(v => decimal.Truncate(Math.Abs((decimal)v)).ToString(CultureInfo.InvariantCulture).TrimStart('0').Length).DefaultIfEmpty(1).Max()));
     }

@@ -95,7 +95,7 @@ R("DELETE", "SEP/Delete", (a, b, _) => seps.Remove(G(Flat(b?["request"]?["t_sep"
 R("GET", "SEP/peserta/*", (a, b, _) =>
 {
     if (P(a[0]) is null) return No("Peserta tidak ditemukan");
-    var list = seps.Values.Where(s => Eq2(s["noKartu"], a[0])).OrderByDescending(s => G(s, "tglSep")).Select(s => (JsonNode)new JsonObject
+    var list = seps.Values.Where(s => SameText(s["noKartu"], a[0])).OrderByDescending(s => G(s, "tglSep")).Select(s => (JsonNode)new JsonObject
     {
         ["noSEP"] = s["noSep"], ["tglSEP"] = G(s, "tglSep"), ["tglPulang"] = G(s, "tglPulang") is "" ? null : s["tglPulang"],
         ["jnsPelayanan"] = G(s, "jnsPelayanan"),
@@ -171,8 +171,8 @@ static string[] Match(string method, string[] pattern, string m, string[] segs)
 (string, string, JsonNode) No(string message) => ("201", message, null);
 static string S(JsonNode n, string k) => n?[k]?.ToString() ?? "";
 static string G(Dictionary<string, string> d, string k) => d.TryGetValue(k, out var v) ? v : "";
-static bool Eq2(string a, string b) => string.Equals(a, b, StringComparison.OrdinalIgnoreCase);
-static bool Eq(JsonNode n, string k, string v) => Eq2(S(n, k), v);
+static bool SameText(string a, string b) => string.Equals(a, b, StringComparison.OrdinalIgnoreCase);
+static bool Eq(JsonNode n, string k, string v) => SameText(S(n, k), v);
 
 // The leaves of a request object by their own names (nested blocks flattened); poliTujuan and poli.tujuan are one field.
 static Dictionary<string, string> Flat(JsonNode n, Dictionary<string, string> d = null)
