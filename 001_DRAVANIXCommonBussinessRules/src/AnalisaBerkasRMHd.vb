@@ -46,6 +46,7 @@ Public Class AnalisaBerkasRMHd
             ' The Size of a Char parameter caps what is sent. A 12-character code here goes as
             ' the first 10 characters.
             cmdToExecute.Parameters.Add(New SqlParameter("@kdanalisa", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Me._kdanalisa))
+            cmdToExecute.Parameters.Add(New SqlParameter("@tglterima", SqlDbType.DateTime, 8, ParameterDirection.Input, False, CType(23, Byte), CType(3, Byte), "", DataRowVersion.Proposed, Me._tglTerima))
             cmdToExecute.Parameters.Add(New SqlParameter("@usrupdate", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Me._usrupdate))
 
             'Open Connection.
@@ -87,6 +88,7 @@ Public Class AnalisaBerkasRMHd
             ' Create Parameters 
             cmdToExecute.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Me._noreg))
             cmdToExecute.Parameters.Add(New SqlParameter("@kdanalisa", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Me._kdanalisa))
+            cmdToExecute.Parameters.Add(New SqlParameter("@tglterima", SqlDbType.DateTime, 8, ParameterDirection.Input, False, CType(23, Byte), CType(3, Byte), "", DataRowVersion.Proposed, Me._tglTerima))
             cmdToExecute.Parameters.Add(New SqlParameter("@usrupdate", SqlDbType.Char, 10, ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", DataRowVersion.Proposed, Me._usrupdate))
 
             'Open Connection.

@@ -84,9 +84,10 @@ Public Class PatientsRecordFilesTests
         Assert.True(h.Delete())
         Assert.Empty(Find(h.SelectAll(), "noreg", reg))
         Assert.Empty(Query("SELECT 1 FROM ri_dtanalisarm WHERE noreg = @p0", reg).Rows)
-        h.NoReg = bad
+        h.NoReg = bad : h.TglTerima = New Date(2024, 1, 5)
         Assert.True(h.Insert())
         Assert.Single(Find(h.SelectAll(), "noreg", bad))
+        Assert.Equal(CObj(New Date(2024, 1, 5)), Find(h.SelectAll(), "noreg", bad)(0)("tglterima"))
     End Sub
 
     <Fact>
