@@ -54,7 +54,7 @@ Partial Public Class BPJSIntegration
             code = New String(CType(metadata("code"), Char()))
             message = New String(CType(metadata("message"), Char()))
 
-            If responseData.Contains("200") Then
+            If code = "200" Then
 
 
                 Dim response = DirectCast(dict("response"), Dictionary(Of String, Object))
@@ -182,6 +182,10 @@ Partial Public Class BPJSIntegration
             code = New String(CType(metadata("code"), Char()))
 
             Dim response = DirectCast(dict("response"), Dictionary(Of String, Object))
+            If IsNothing(response) Then
+                responseData = String.Format("{0}|{1}|{2}", "0", responseData, message)
+                Return responseData
+            End If
             Dim peserta = DirectCast(response("peserta"), Dictionary(Of String, Object))
 
             If IsNothing(peserta) Then

@@ -41,6 +41,7 @@ Public Class BpjsIntegrationTests
         Dim r = b.GetPesertaVclaimByNoKartu("0009999999999", Today)
         Assert.StartsWith("0|", r) : Assert.EndsWith("|Peserta tidak ditemukan", r)
         Assert.StartsWith("0|", b.GetPesertaByNoKartu("0009999999999"))
+        Assert.StartsWith("0|", b.GetPesertaByNIK("3171019999999999"))
         Assert.Null(b.GetRiwayatKunjunganVclaimByNoKartu("0009999999999"))
     End Sub
 
