@@ -527,9 +527,9 @@ Public Class BPJSRegistration
                 .AddWithValue("@TipeRujukan", _tipeRujukan)
                 .AddWithValue("@RujukKe", _RujukKe)
                 .AddWithValue("@PoliKe", _PoliKe)
-                ' The referral diagnosis is taken from KdDiagnosa. The DiagRujukan property is not
-                ' read by any method here.
-                .AddWithValue("@KdDiagnosaRujukan", _KdDiagnosa)
+                ' The referral diagnosis is taken from DiagRujukan, or from KdDiagnosa when
+                ' DiagRujukan is not set.
+                .AddWithValue("@KdDiagnosaRujukan", If(_DiagRujukan.IsNull, _KdDiagnosa, _DiagRujukan))
                 .AddWithValue("@Catatan", _Catatan)
                 .AddWithValue("@usrInsert", _usrInsert)
                 .AddWithValue("@usrUpdate", _usrUpdate)
@@ -565,7 +565,7 @@ Public Class BPJSRegistration
                 .AddWithValue("@TipeRujukan", _tipeRujukan)
                 .AddWithValue("@RujukKe", _RujukKe)
                 .AddWithValue("@PoliKe", _PoliKe)
-                .AddWithValue("@KdDiagnosaRujukan", _KdDiagnosa)
+                .AddWithValue("@KdDiagnosaRujukan", If(_DiagRujukan.IsNull, _KdDiagnosa, _DiagRujukan))
                 .AddWithValue("@Catatan", _Catatan)
                 ' Only usrUpdate is sent as the user, so the inserting user stays out of this
                 ' call.

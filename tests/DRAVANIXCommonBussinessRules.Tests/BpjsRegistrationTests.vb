@@ -53,6 +53,9 @@ Public Class BpjsRegistrationTests
         r.UpdateRujukan()
         Dim dt = r.SelectCekRujukan()
         Assert.Equal("JAN", dt.Rows(0)("polike")) : Assert.Equal("I10", dt.Rows(0)("kddiagnosarujukan"))
+        r.DiagRujukan = "A09"
+        r.UpdateRujukan()
+        Assert.Equal("A09", r.SelectCekRujukan().Rows(0)("kddiagnosarujukan"))
         r.isDeleted = "True"
         r.DeleteRujukan()
         Assert.Empty(r.SelectCekRujukan().Rows.Cast(Of DataRow))
