@@ -51,7 +51,7 @@ Public NotInheritable Class Constants
         Public Const FM_KODE_LOKASI_TUNAI As String = "lkcash" 'KDGDLOKS
 
         Public Const FM_KODE_GUDANG_PENERIMAAN As String = "gdterima" 'KDGDGUD
-        Public Const FM_KODE_LOKASI_PENERIMAAN As String = "gdterima" 'KDGDLOKS
+        Public Const FM_KODE_LOKASI_PENERIMAAN As String = "lkterima" 'KDGDLOKS
 
         Public Const FM_KODE_GUDANG_PRODUKSI As String = "gdproduksi" 'KDGDGUD
         Public Const FM_KODE_LOKASI_PRODUKSI As String = "lkproduksi" 'KDGDLOKS
