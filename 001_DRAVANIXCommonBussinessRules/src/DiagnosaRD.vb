@@ -274,6 +274,8 @@ Public Class DiagnosaRD
             _mainConnection.Open()
             myCommand.ExecuteNonQuery()
 
+            _counter = myCommand.Parameters("@counter").Value
+
             Return True
 
         Catch ex As Exception

@@ -121,6 +121,7 @@ Public Class ClinicalTests
         Assert.True(rd.Insert())
         rd.Jndiagnosa = utama : rd.Kddiagnosa = "A09"
         Assert.True(rd.Insert())
+        Assert.Equal("A09", rd.SelectByCounter().Rows(0)("kddiagnosa").ToString())
         Dim main As DataTable = rd.SelectByNoRegDiagnosaUtama()
         Assert.Equal("A09", main.Rows(0)("kddiagnosa").ToString())
         Assert.Single(main.Rows)
