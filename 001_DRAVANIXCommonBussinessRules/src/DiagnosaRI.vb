@@ -185,9 +185,9 @@ Public Class DiagnosaRI
         cmdToExecute.Connection = _mainConnection
 
         Try
-            ' Size caps @noreg at 10 characters. A longer registration number is cut to 10 before
-            ' it is sent.
-            cmdToExecute.Parameters.Add(New SqlClient.SqlParameter("@noreg", System.Data.SqlDbType.Char, 10, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", System.Data.DataRowVersion.Proposed, _noreg))
+            ' Size caps @noreg at 15 characters, the same as SelectByNoReg. A longer registration
+            ' number is cut to 15 before it is sent.
+            cmdToExecute.Parameters.Add(New SqlClient.SqlParameter("@noreg", System.Data.SqlDbType.Char, 15, System.Data.ParameterDirection.Input, False, CType(0, Byte), CType(0, Byte), "", System.Data.DataRowVersion.Proposed, _noreg))
             _mainConnection.Open()
             adapter.Fill(dt)
             retval = dt
