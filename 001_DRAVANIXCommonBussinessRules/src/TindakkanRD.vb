@@ -69,10 +69,10 @@ Public Class TindakkanRD
 			SqlCmd.Parameters.Add(New SqlParameter("@kddranes", SqlDbType.Char, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _kddranes))
 			SqlCmd.Parameters.Add(New SqlParameter("@cito", SqlDbType.Bit, 1, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _cito))
 			SqlCmd.Parameters.Add(New SqlParameter("@norm", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _norm))
-			' The size is the trimmed length of the note, e.g. "  jahit  " gives 5. If
+			' The size is the full length of the note, e.g. "  jahit  " gives 9. If
 			' Keterangan was never set, _keterangan is Null and .Value throws here. The catch
 			' then publishes it and Insert returns False without touching the database.
-			SqlCmd.Parameters.Add(New SqlParameter("@keterangan", SqlDbType.Text, _keterangan.Value.Trim.Length, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _keterangan))
+			SqlCmd.Parameters.Add(New SqlParameter("@keterangan", SqlDbType.Text, _keterangan.Value.Length, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _keterangan))
 			SqlCmd.Parameters.Add(New SqlParameter("@smf", SqlDbType.VarChar, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _smf))
 			SqlCmd.Parameters.Add(New SqlParameter("@tmpopr", SqlDbType.VarChar, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _tmpOpr))
 			' The connection is opened inside Try, so a failed Open is published like any
@@ -119,7 +119,7 @@ Public Class TindakkanRD
 			SqlCmd.Parameters.Add(New SqlParameter("@norm", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _norm))
 			' Same rule as in Insert: Keterangan must be set beforehand, or this line throws
 			' and Update returns False.
-			SqlCmd.Parameters.Add(New SqlParameter("@keterangan", SqlDbType.Text, _keterangan.Value.Trim.Length, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _keterangan))
+			SqlCmd.Parameters.Add(New SqlParameter("@keterangan", SqlDbType.Text, _keterangan.Value.Length, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _keterangan))
 			SqlCmd.Parameters.Add(New SqlParameter("@smf", SqlDbType.VarChar, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _smf))
 			SqlCmd.Parameters.Add(New SqlParameter("@tmpopr", SqlDbType.VarChar, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _tmpOpr))
 			_mainConnection.Open()

@@ -214,6 +214,9 @@ Public Class ClinicalTests
         rd.Keterangan = "jahit ulang"
         Assert.True(rd.Update())
         Assert.Equal("jahit ulang", rd.SelectByNoReg().Rows(0)("keterangan").ToString())
+        rd.Keterangan = "  jahit"
+        Assert.True(rd.Update())
+        Assert.Equal("  jahit", rd.SelectByNoReg().Rows(0)("keterangan").ToString())
         Assert.Contains(rd.noreg.Value, Values(rd.SelectAll(), "noreg"))
         Assert.True(rd.Delete())
         Assert.Empty(rd.SelectByNoReg().Rows)
