@@ -53,9 +53,8 @@ Public Class TindakkanRD
 
 
 		Try
-			' @counter is an output parameter, so the procedure creates the record number.
-			' This method does not read it back, so Counter keeps whatever value it had before
-			' Insert.
+			' @counter is an output parameter, so the procedure creates the record number,
+			' and Insert copies it into Counter.
 			SqlCmd.Parameters.Add(New SqlParameter("@counter", SqlDbType.Decimal, 9, ParameterDirection.Output, False, 18, 0, "", DataRowVersion.Proposed, _counter))
 			SqlCmd.Parameters.Add(New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _noreg))
 			SqlCmd.Parameters.Add(New SqlParameter("@kdtindakan", SqlDbType.Char, 10, ParameterDirection.Input, False, 0, 0, "", DataRowVersion.Proposed, _kdtindakan))
@@ -80,6 +79,7 @@ Public Class TindakkanRD
 			' does nothing.
 			_mainConnection.Open()
 			SqlCmd.ExecuteNonQuery()
+			_counter = SqlCmd.Parameters("@counter").Value
 
 			IsSuccess = True
 		Catch ex As Exception

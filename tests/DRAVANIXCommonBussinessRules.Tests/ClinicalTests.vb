@@ -210,6 +210,7 @@ Public Class ClinicalTests
         Assert.True(rd.Insert())
         Dim row As DataRow = rd.SelectByNoReg().Rows(0)
         Assert.Equal(New DateTime(2024, 5, 1, 7, 0, 0), CDate(row("tglopr")))
+        Assert.Equal(CDec(row("counter")), rd.Counter.Value)
         rd.Counter = New SqlDecimal(CDec(row("counter")))
         rd.Keterangan = "jahit ulang"
         Assert.True(rd.Update())
