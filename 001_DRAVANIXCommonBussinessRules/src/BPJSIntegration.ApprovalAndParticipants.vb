@@ -147,7 +147,7 @@ Partial Public Class BPJSIntegration
             Dim metadata = DirectCast(col("metaData"), Dictionary(Of String, Object))
             errorCode = CStr(CType(metadata("code"), Char()))
             errorMsg = CStr(CType(metadata("message"), Char()))
-            If result.Contains("200") Then
+            If errorCode = "200" Then
                 Dim dictResponse = DirectCast(col("response"), Dictionary(Of String, Object))
                 Dim dataPeserta = DirectCast(dictResponse("peserta"), Dictionary(Of String, Object))
                 If IsNothing(dataPeserta) Then
@@ -239,7 +239,7 @@ Partial Public Class BPJSIntegration
             errorCode = CStr(CType(metadata("code"), Char()))
             errorMsg = CStr(CType(metadata("message"), Char()))
 
-            If result.Contains("200") Then
+            If errorCode = "200" Then
                 Dim dictResponse = DirectCast(col("response"), Dictionary(Of String, Object))
                 Dim dataPeserta = DirectCast(dictResponse("peserta"), Dictionary(Of String, Object))
                 If IsNothing(dataPeserta) Then

@@ -288,7 +288,7 @@ Partial Public Class BPJSIntegration
             message = New String(CType(dictmeta("message"), Char()))
             ErrorCode = New String(CType(dictmeta("code"), Char()))
 
-            If responseText.Contains("200") Then
+            If ErrorCode = "200" Then
                 Dim dictResponse = DirectCast(dict("response"), Dictionary(Of String, Object))
                 Dim dictdataPasien = DirectCast(dictResponse("peserta"), Dictionary(Of String, Object))
 
