@@ -38,7 +38,7 @@ Public Class AnalisaBerkasRMHd
         cmdToExecute.CommandType = CommandType.StoredProcedure
         cmdToExecute.Connection = _mainConnection
 
-        'Exec spri_hdanalisarm_Insert @noreg, @kdanalisa, @usrupdate
+        'Exec spri_hdanalisarm_Insert @noreg, @kdanalisa, @tglterima, @usrupdate
 
         Try
             ' Create Parameters 
@@ -82,6 +82,7 @@ Public Class AnalisaBerkasRMHd
         'Exec spri_hdanalisarm_Update
         '@noreg, 
         '@kdanalisa,
+        '@tglterima,
         '@usrupdate
 
         Try
