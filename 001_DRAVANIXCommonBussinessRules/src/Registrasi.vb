@@ -313,9 +313,8 @@ Public Class Registrasi
         oSqlCmdHistItpi.CommandType = CommandType.StoredProcedure
         oSqlCmdHistItpi.Connection = _mainConnection
 
-        ' The connection opens here, before the Try. An exception raised while the parameters
-        ' below are built therefore goes to the caller rather than being published.
-        _mainConnection.Open()
+        ' An exception raised while the parameters below are built goes to the caller rather
+        ' than being published; the connection is not open yet.
 
         oSqlCmd.Parameters.Add( _
                New SqlParameter("@noreg", SqlDbType.Char, 15, ParameterDirection.Input, False, _
@@ -510,6 +509,7 @@ Public Class Registrasi
         ' Every command must be bound to _transaction. SqlClient refuses to execute a command
         ' on a connection with a pending local transaction unless the command carries that
         ' transaction.
+        _mainConnection.Open()
         Begintrans()
         ' The same transaction object is shared by all four commands. It is disposed in
         ' Finally after the connection closes, whatever the outcome.

@@ -101,6 +101,9 @@ Public Class RegistrationTests
         Assert.ThrowsAny(Of Exception)(Function() r.UpdatePasienPulang())
         Assert.False(CBool(RiRow(noreg)("keluar")))
         Assert.Equal("02", First(Query("SELECT statustt FROM ri_ttidur WHERE nott = @p0", nott)))
+        ' A discharge date without the discharge condition is refused, and the connection is left closed.
+        r.Kdruang = "R1" : r.tglkeluar = New SqlDateTime(#5/14/2025#)
+        Assert.ThrowsAny(Of Exception)(Function() r.UpdatePasienPulang())
         r.ResumeKeterangan = "stabil" : r.ResumeTindakkan = "infus" : r.ResumeSaran = "kontrol" : r.ResumeObat = "parasetamol"
         Assert.True(r.UpdateResumePasienRI())
         Dim row = RiRow(noreg)
