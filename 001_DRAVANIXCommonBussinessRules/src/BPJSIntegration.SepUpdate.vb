@@ -181,8 +181,7 @@ Partial Public Class BPJSIntegration
                     str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, strError)
                 End If
             Else
-                MsgBox(Me, CInt(strError))
-                Return Nothing
+                str = String.Format("{0}|{1}|{2}", "0", "", strError)
             End If
         Catch ex As WebException
             str = "null"
@@ -316,8 +315,7 @@ Partial Public Class BPJSIntegration
                     str = String.Format("{0}|{1}|{2}", "1", _strNoSEP.Trim, strError)
                 End If
             Else
-                MsgBox(Me, CInt(strError))
-                Return Nothing
+                str = String.Format("{0}|{1}|{2}", "0", "", strError)
             End If
         Catch ex As WebException
             str = "null"

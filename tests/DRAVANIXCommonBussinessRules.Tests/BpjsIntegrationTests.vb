@@ -103,6 +103,7 @@ Public Class BpjsIntegrationTests
         Assert.Equal(DateTime.Today, Visit(c.GetRiwayatKunjunganByNoKartu(Budi), no)(0)("tglPulang"))
         Assert.Equal("1|OK|OK", b.DeleteSEP())
         Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(no))
+        Assert.Equal("0||No. SEP tidak ditemukan", b.UpdateSEP())
     End Sub
 
     <Fact>
@@ -120,6 +121,7 @@ Public Class BpjsIntegrationTests
         Assert.Equal("naik kelas", c.strCatatan) : Assert.Equal("2", c.strKdJnsPeserta)
         Assert.Equal("1|OK|OK", b.DeleteVclaimSEP())
         Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(b.strNoSEP))
+        Assert.Equal("0||No. SEP tidak ditemukan", b.UpdateVclaim())
     End Sub
 
     <Fact>
