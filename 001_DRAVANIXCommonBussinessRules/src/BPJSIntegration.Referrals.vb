@@ -51,6 +51,9 @@ Partial Public Class BPJSIntegration
             strResponseMessage = New String(dataMeta("message"))
 
             'Get Response
+            If strResponseStatus <> "200" Then
+                Return String.Format("{0}|{1}|{2}", "0", strBody, strResponseMessage)
+            End If
             Dim dataResponse As Dictionary(Of String, Object) = dataResult("response")
 
             Dim dataRujukan As Dictionary(Of String, Object) = dataResponse("rujukan")

@@ -64,6 +64,7 @@ Public Class BpjsIntegrationTests
         Dim b As New BPJSIntegration()
         Assert.StartsWith("1|", b.getRujukanByNoRujukan("0114U0020725P000101", "1"))
         Assert.Equal("INT", b.strKdPoli) : Assert.Equal("0114U002", b.kdPerujuk) : Assert.Equal("AKTIF", b.nmStatusPeserta)
+        Assert.StartsWith("0|", b.getRujukanByNoRujukan("0114U0020725P999999", "1"))
         Assert.StartsWith("1|", b.GetPesertaVclaimByNoRujukan("0102R0030725B000103", 1))
         Assert.Equal("JAN", b.strKdPoli) : Assert.Equal("RSUD KOTA", b.strNmRujukan) : Assert.Equal("2", b.kdLayan)
         Assert.StartsWith("1|", b.getRujukanByNoPeserta(Siti))
