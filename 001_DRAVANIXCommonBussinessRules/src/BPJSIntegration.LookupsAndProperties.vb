@@ -117,8 +117,10 @@ Partial Public Class BPJSIntegration
         Catch WebEx As System.Net.WebException
             ' For an HTTP error status the service still sends a JSON body, so the reply is
             ' read from the exception's response and its "response" field is returned in the
-            ' same way as on success.
+            ' same way as on success. With no reply at all (refused, timed out) an empty string is
+            ' returned, as for an error reply without a response.
             response = WebEx.Response
+            If IsNothing(response) Then Return String.Empty
             Dim responseStream As Stream = response.GetResponseStream()
             Dim responseValue As String = String.Empty
 

@@ -494,6 +494,7 @@ Partial Public Class BPJSIntegration
             'WebException is thrown when an error occurs while the WebRequest is processing a request. You catch
             'the exception in the standard fashion.
             objWebResponse = CType(ex.Response, Net.HttpWebResponse)
+            If IsNothing(objWebResponse) Then Return String.Format("{0}|{1}|{2}", "0", "null", ex.Message)
             Dim responseStream As Stream = objWebResponse.GetResponseStream()
             Using reader = New StreamReader(responseStream)
                 str = reader.ReadToEnd()

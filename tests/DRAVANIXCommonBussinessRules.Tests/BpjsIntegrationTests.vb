@@ -45,17 +45,21 @@ Public Class BpjsIntegrationTests
         Assert.Null(b.GetRiwayatKunjunganVclaimByNoKartu("0009999999999"))
     End Sub
 
+    ''' <summary>A BPJSIntegration made while the setting kode briefly holds nilai.</summary>
+    Private Function NewWithSetting(ByVal kode As String, ByVal nilai As String) As BPJSIntegration
+        Const sql As String = "UPDATE setvar SET nilai = @p0 WHERE app = 'RS_' AND kode = @p1"
+        Dim kept = New SetVar().GetValue(kode, "RS_")
+        Query(sql, nilai, kode)
+        Try
+            Return New BPJSIntegration()
+        Finally
+            Query(sql, kept, kode)
+        End Try
+    End Function
+
     <Fact>
     Public Sub AWrongConsumerSecretIsRefused()
-        Const sql As String = "UPDATE setvar SET nilai = @p0 WHERE app = 'RS_' AND kode = 'BPJS_ConsumerSecret'"
-        Dim secret = New SetVar().GetValue("BPJS_ConsumerSecret", "RS_")
-        Dim b As BPJSIntegration
-        Query(sql, "not-the-secret")
-        Try
-            b = New BPJSIntegration()
-        Finally
-            Query(sql, secret)
-        End Try
+        Dim b = NewWithSetting("BPJS_ConsumerSecret", "not-the-secret")
         Assert.Equal("0|null|Peserta dengan Nomor Kartu " & Budi & " tidak ditemukan!", b.GetPesertaVclaimByNoKartu(Budi, Today))
     End Sub
 
@@ -102,6 +106,9 @@ Public Class BpjsIntegrationTests
         b.strTglPulang = Today
         Assert.Equal("1|" & no & "|OK", b.UpdateTanggalPulang())
         Assert.Equal(DateTime.Today, Visit(c.GetRiwayatKunjunganByNoKartu(Budi), no)(0)("tglPulang"))
+        Dim d = NewWithSetting("BPJS_URL", "http://127.0.0.1:1/")
+        d.strNoSEP = no : d.strTglPulang = Today
+        Assert.StartsWith("0|null|", d.UpdateTanggalPulang())
         Assert.Equal("1|OK|OK", b.DeleteSEP())
         Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(no))
         Assert.Equal("0||No. SEP tidak ditemukan", b.UpdateSEP())
@@ -169,6 +176,10 @@ Public Class BpjsIntegrationTests
         Assert.Equal(no, b.SaveMappingTransaksi())
         b.strNoSEP = "0101R0010000V000000"
         Assert.Equal("", b.SaveMappingTransaksi())
+        ' No service listens on port 1: with no reply at all the mapping also gives an empty string.
+        Dim d = NewWithSetting("BPJS_URL", "http://127.0.0.1:1/")
+        d.strNoSEP = no : d.strNoTrans = b.strNoTrans
+        Assert.Equal("", d.SaveMappingTransaksi())
     End Sub
 
 End Class
