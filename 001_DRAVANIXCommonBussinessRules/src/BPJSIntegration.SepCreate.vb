@@ -537,7 +537,7 @@ Partial Public Class BPJSIntegration
                 _strCatatan = New String(CType(data("catatan"), Char()))
                 _strNmDiagAwal = New String(CType(data("diagnosa"), Char()))
                 _strNmJnsPelayanan = New String(CType(data("jnsPelayanan"), Char()))
-                _strKdJnsPelayanan = New String(CType(data("kelasRawat"), Char()))
+                _strKdJnsPeserta = New String(CType(data("kelasRawat"), Char()))
                 _strNoSEP = New String(CType(data("noSep"), Char()))
                 _strpenjamin = New String(CType(data("penjamin"), Char()))
                 _strasuransi = New String(CType(data("peserta")("asuransi"), Char()))

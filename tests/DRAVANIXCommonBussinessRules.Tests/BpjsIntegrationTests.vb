@@ -121,7 +121,7 @@ Public Class BpjsIntegrationTests
         b.strasalRujukan = "1" : b.strTglRujukan = "2025-07-09" : b.strNoRujukan = "0101P0010725P000102" : b.strKdRujukan = "0101P001"
         b.strKdDiagAwal = "A09" : b.strKdPoli = "INT" : b.streksekutif = "0" : b.strUser = "test"
         Assert.StartsWith("1|", b.GenerateVclaim())
-        Assert.Equal("SITI AMINAH", b.strNama) : Assert.Equal("INT", b.strKdPoli)
+        Assert.Equal("SITI AMINAH", b.strNama) : Assert.Equal("INT", b.strKdPoli) : Assert.Equal("2", b.strKdJnsPelayanan)
         b.strCatatan = "naik kelas" : b.strKdKelas = "2"
         Assert.Equal("1|" & b.strNoSEP & "|OK", b.UpdateVclaim())
         Dim c As New BPJSIntegration()
