@@ -209,7 +209,7 @@ Partial Public Class BPJSIntegration
             Kiriman.Append(",")
 
             Kiriman.Append("""user"":")
-            Kiriman.Append("""" + _strUser + """")
+            Kiriman.Append(Web.HttpUtility.JavaScriptStringEncode(_strUser, True))
 
             Kiriman.Append("}")
 

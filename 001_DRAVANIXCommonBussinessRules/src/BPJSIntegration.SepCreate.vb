@@ -146,7 +146,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
             requestBody.Append(",")
             requestBody.Append("""catatan"":")
-            requestBody.Append("""" & _strCatatan & """") 'catatan
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strCatatan, True)) 'catatan
             requestBody.Append(",") 'diagnosa awal
             requestBody.Append("""diagAwal"":")
             requestBody.Append("""" & _strKdDiagAwal & """")
@@ -164,7 +164,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strLokasiKasus & """")
             requestBody.Append(",") 'User
             requestBody.Append("""user"":")
-            requestBody.Append("""" & _strUser & """")
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strUser, True))
             requestBody.Append(",") 'NoRM
             requestBody.Append("""noMr"":")
             requestBody.Append("""" & _strNoRM & """")
@@ -274,7 +274,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strKdJnsPelayanan & """") 'jnsPelayanan
             requestBody.Append(",")
             requestBody.Append("""catatan"":")
-            requestBody.Append("""" & _strKeterangan & """") 'catatan
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strKeterangan, True)) 'catatan
             requestBody.Append(",")
             requestBody.Append("""diagRujukan"":")
             requestBody.Append("""" & _strKodeDiagnosa & """") 'diagRujukan
@@ -286,7 +286,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strKdPoliTujuan & """") 'poliRujukan
             requestBody.Append(",")
             requestBody.Append("""user"":")
-            requestBody.Append("""" & _strUser & """") 'user
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strUser, True)) 'user
             requestBody.Append("}")
             requestBody.Append("}")
             requestBody.Append("}")
@@ -416,7 +416,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("}")
             requestBody.Append(",")
             requestBody.Append("""catatan"":")
-            requestBody.Append("""" & _strCatatan & """") 'catatan
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strCatatan, True)) 'catatan
             requestBody.Append(",") 'diagnosa awal
             requestBody.Append("""diagAwal"":")
             requestBody.Append("""" & _strKdDiagAwal & """")
@@ -456,7 +456,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strTglKLL & """") 'tglKejadian
             requestBody.Append(",")
             requestBody.Append("""keterangan"":")
-            requestBody.Append("""" & _strKetKLL & """") 'keterangan
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strKetKLL, True)) 'keterangan
             requestBody.Append(",") 'suplesi
             requestBody.Append("""suplesi"":")
             requestBody.Append("{")
@@ -494,7 +494,7 @@ Partial Public Class BPJSIntegration
             requestBody.Append("""" & _strnoTlp & """") 'noTelp
             requestBody.Append(",")
             requestBody.Append("""user"":")
-            requestBody.Append("""" & _strUser & """") 'User
+            requestBody.Append(Web.HttpUtility.JavaScriptStringEncode(_strUser, True)) 'User
             requestBody.Append("}")
             requestBody.Append("}")
             requestBody.Append("}")

@@ -90,6 +90,11 @@ Public Class BpjsIntegrationTests
         Assert.Equal("MAT", c.strKdPoli) : Assert.Equal("A09", c.strKdDiagAwal) : Assert.Equal(Siti, c.strNoKartu)
         Assert.Equal("1|OK|OK", b.DeleteRujukanSEP_VClaim())
         Assert.StartsWith("0|", c.GetPesertaVclaimByNoRujukan(no, 1))
+        ' A note with quotes and a backslash reaches the service whole.
+        b.strKeterangan = "kontrol ""ulang"" \ poli"
+        Assert.StartsWith("1|", b.InsertRujukanSEP_VClaim())
+        Assert.StartsWith("1|", b.UpdateRujukanSEP_VClaim())
+        c.getRujukanByNoRujukan(b.strNoRujukan, "2") : Assert.Equal(b.strKeterangan, c.strkeluhan)
     End Sub
 
     <Fact>
@@ -112,6 +117,10 @@ Public Class BpjsIntegrationTests
         Assert.Equal("1|OK|OK", b.DeleteSEP())
         Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(no))
         Assert.Equal("0||No. SEP tidak ditemukan", b.UpdateSEP())
+        b.strCatatan = "kontrol ""gula"" \ puasa"
+        Assert.StartsWith("1|", b.GenerateSEP())
+        Assert.Equal("1|" & b.strNoSEP & "|OK", b.UpdateSEP())
+        c.GetPesertaVclaimByNoSEP(b.strNoSEP) : Assert.Equal(b.strCatatan, c.strCatatan)
     End Sub
 
     <Fact>
@@ -130,6 +139,10 @@ Public Class BpjsIntegrationTests
         Assert.Equal("1|OK|OK", b.DeleteVclaimSEP())
         Assert.ThrowsAny(Of Exception)(Function() c.GetPesertaVclaimByNoSEP(b.strNoSEP))
         Assert.Equal("0||No. SEP tidak ditemukan", b.UpdateVclaim())
+        b.strCatatan = "naik ""kelas"" \ 2"
+        Assert.StartsWith("1|", b.GenerateVclaim())
+        Assert.Equal("1|" & b.strNoSEP & "|OK", b.UpdateVclaim())
+        c.GetPesertaVclaimByNoSEP(b.strNoSEP) : Assert.Equal(b.strCatatan, c.strCatatan)
     End Sub
 
     <Fact>
@@ -138,6 +151,9 @@ Public Class BpjsIntegrationTests
         b.strNoKartu = Siti : b.strKdJnsPelayanan = "2" : b.strKeterangan = "SEP terlambat" : b.strUser = "test"
         b.strTglSep = DateTime.Today.AddDays(-CInt(NewKey(""))).ToString("yyyy-MM-dd")
         Assert.ThrowsAny(Of Exception)(Function() b.AprovalPengajuanSEP_VClaim())
+        Assert.Equal("1|" & Siti & "|OK", b.PengajuanSEP_VClaim())
+        Assert.Equal("1|" & Siti & "|OK", b.AprovalPengajuanSEP_VClaim())
+        b.strKeterangan = "SEP ""terlambat"" \ rujukan" : b.strTglSep = DateTime.Today.AddDays(-CInt(NewKey(""))).ToString("yyyy-MM-dd")
         Assert.Equal("1|" & Siti & "|OK", b.PengajuanSEP_VClaim())
         Assert.Equal("1|" & Siti & "|OK", b.AprovalPengajuanSEP_VClaim())
     End Sub
