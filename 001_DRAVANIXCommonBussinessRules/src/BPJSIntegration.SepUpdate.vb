@@ -358,6 +358,7 @@ Partial Public Class BPJSIntegration
             builder1.Append("<noMR>")
             builder1.Append(_strNoRM)
             builder1.Append("</noMR>")
+            builder1.Append("</request>")
 
             sParam = builder1.ToString
             Dim textEncoding As New UTF8Encoding

@@ -105,9 +105,9 @@ R("GET", "SEP/peserta/*", (a, b, _) =>
     return Ok(new JsonObject { ["count"] = list.Length, ["list"] = new JsonArray(list) });
 });
 R("POST", "gruper/grouper/save", (a, b, raw) =>
-{   // the body is <request><noMR>…</noMR>, not JSON: the grouper is kept for the latest SEP of that medical record
-    var i = raw.IndexOf("<noMR>", StringComparison.OrdinalIgnoreCase);
-    var noMR = i < 0 ? "" : raw[(i + 6)..].Split('<')[0].Trim();
+{   // the body is the XML <request><noMR>…</noMR></request>, not JSON (not well-formed: HTTP 500); the grouper is
+    // kept for the latest SEP of that medical record
+    var noMR = System.Xml.Linq.XElement.Parse(raw).Element("noMR")?.Value.Trim() ?? "";
     var sep = seps.Values.Where(s => noMR != "" && G(s, "noMr") == noMR).MaxBy(s => G(s, "tglSep"));
     if (sep is null) return ("404", "SEP untuk No. RM tidak ditemukan", null); // HTTP 404: the code judges this reply by its status
     grouper.Add((noMR, sep["noSep"]));
