@@ -149,7 +149,7 @@ Public Class RekamMedis
             & "       '' AS kddiagnosa, " _
             & "       '' AS nmdiagnosa " _
             & "FROM         fm_hdbebas r " _
-            & "WHERE        r.norm <> '' AND r.norm = @norm AND r.Batal=0 AND r.posting = 1) x " & filter & "ORDER BY x.TglDatang DESC, x.JamDatang DESC"
+            & "WHERE        r.norm <> '' AND r.norm = @norm AND r.Batal=0 AND r.posting = 1) x " & filter & "ORDER BY CAST(LEFT(x.TglDatang, 11) AS datetime) DESC, x.JamDatang DESC"
 
         cmd.CommandType = CommandType.Text
         Dim dt As New DataTable("Registrations")

@@ -120,8 +120,9 @@ Public Class PatientsTests
               "INSERT INTO rj_transhd (noreg, nobukti) VALUES (@p0, 'B1');" &
               "INSERT INTO rd_reg (noreg, norm, tgldatang, jamdatang, batal) VALUES (@p2, @p1, '2024-04-06', '21:15', false);" &
               "INSERT INTO medis (kode, nama) VALUES (@p3, 'dr. Fajar');" &
-              "INSERT INTO lb_trnshdpnj (nolab, norm, tgltrans, jamtrans, kdpengirim, nopengirim, batal) VALUES (@p4, @p1, '2024-02-01', '07:00', @p5, @p3, false)",
-              rj, norm, NewKey("RD"), dokter, NewKey("LB"), New SetVar().GetValue("kdPDokPrak", "RS_"))
+              "INSERT INTO lb_trnshdpnj (nolab, norm, tgltrans, jamtrans, kdpengirim, nopengirim, batal) VALUES (@p4, @p1, '2024-02-01', '07:00', @p5, @p3, false);" &
+              "INSERT INTO fm_hdbebas (noresep, norm, tglresep, jamresep, batal, posting) VALUES (@p6, @p1, '2024-01-10', '10:00', false, true)",
+              rj, norm, NewKey("RD"), dokter, NewKey("LB"), New SetVar().GetValue("kdPDokPrak", "RS_"), NewKey("FB"))
         Assert.True(New Diagnosa() With {.kddiagnosa = diag, .nmdiagnosa = "Diare"}.Insert())
         Assert.True(New DiagnosaPasien() With {.Noreg = rj, .NoBukti = "B1", .Kdjnsdiagnosa = utama, .Kddiagnosa = diag}.Insert())
         Dim m As New RekamMedis()
@@ -129,6 +130,7 @@ Public Class PatientsTests
         Assert.Equal({"06 Apr 2024 21:15", "IGD", "PRIBADI"}, {t.Rows(0)("TglDatang"), t.Rows(0)("ServiceUnitName"), t.Rows(0)("NmPenjaminBayar")})
         Assert.Equal({rj, diag, "Diare"}, {t.Rows(1)("Noreg"), t.Rows(1)("kddiagnosa"), t.Rows(1)("nmdiagnosa")})
         Assert.Equal({"Laboratorium", "dr. Fajar"}, {t.Rows(2)("ServiceUnitName"), t.Rows(2)("NmDokter")})
+        Assert.Equal("Farmasi", t.Rows(3)("ServiceUnitName"))
         Assert.Equal(rj, Assert.Single(m.GetRegistration(norm, "x.Noreg = '" & rj & "' ").Rows)("Noreg"))
         Assert.Equal("RD", Assert.Single(m.GetRegistration2(norm, "RD").Rows)("unit"))
         Assert.Equal(2, m.GetHistoryRekamMedis(norm).Rows.Count)
