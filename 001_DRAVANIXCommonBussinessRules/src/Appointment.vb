@@ -376,9 +376,8 @@ Public Class Appointment
                _mainConnection.Open()
                objDA.Fill(objTable)
 
-               If objTable.Rows.Count > 0 Then
-                   ' A blank RCount is not tested here. Substring then throws and the method
-                   ' returns Nothing.
+               ' A blank RCount gives 0001, the same as no row at all, as in SelectAppNumber.
+               If objTable.Rows.Count > 0 AndAlso Len(Trim(ProcessNull.GetString(objTable.Rows(0).Item("RCount")))) > 0 Then
                    strP = ProcessNull.GetString(objTable.Rows(0).Item("RCount")).Substring(6, 4)
                    ' The sequence is only re-padded to four digits, not incremented.
                    strAppNo = Format(_TglApp.Value, "yyMMdd") + Format(CInt(strP), "0###")
