@@ -36,8 +36,8 @@ namespace DRAVANIX.Medinfras.Data.Service
         private decimal _UnitPrice;
         private DateTime _CreatedDate;
         private string _CreatedBy;
-        private string _UpdatedDate;
-        private DateTime _UpdatedBy;
+        private DateTime _UpdatedDate;
+        private string _UpdatedBy;
 
         /// <summary>
         /// Each Column attribute gives the view column Name and a DataType string. Changing a
@@ -138,14 +138,14 @@ namespace DRAVANIX.Medinfras.Data.Service
             get { return _CreatedBy; }
             set { _CreatedBy = value; }
         }
-        [DRAVANIX.Data.Core.Dal.ColumnAttribute(Name = "UpdatedDate", DataType = "String")]
-        public string UpdatedDate
+        [DRAVANIX.Data.Core.Dal.ColumnAttribute(Name = "UpdatedDate", DataType = "DateTime")]
+        public DateTime UpdatedDate
         {
             get { return _UpdatedDate; }
             set { _UpdatedDate = value; }
         }
-        [DRAVANIX.Data.Core.Dal.ColumnAttribute(Name = "UpdatedBy", DataType = "DateTime")]
-        public DateTime UpdatedBy
+        [DRAVANIX.Data.Core.Dal.ColumnAttribute(Name = "UpdatedBy", DataType = "String")]
+        public string UpdatedBy
         {
             get { return _UpdatedBy; }
             set { _UpdatedBy = value; }
