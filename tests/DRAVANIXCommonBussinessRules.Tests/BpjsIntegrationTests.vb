@@ -1,6 +1,6 @@
 ''' <summary>
 ''' BPJSIntegration against the insurance web-service stand-in (stubs/vclaim) and its data.json. All tests of the
-''' class are in this one class, so they run one after another (the wrong-secret test changes a setting briefly).
+''' class are in this one class, so they run one after another (NewWithSetting changes a setting briefly).
 ''' </summary>
 Public Class BpjsIntegrationTests
     Inherits DbTest
